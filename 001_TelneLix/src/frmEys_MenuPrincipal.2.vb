@@ -1,0 +1,4 @@
+Partial Public Class frmEys_MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+End Class

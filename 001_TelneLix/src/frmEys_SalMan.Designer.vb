@@ -1,0 +1,861 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmEys_SalMan
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ErrorProv As System.Windows.Forms.ErrorProvider
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Cve As DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents Desc As DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents xCve As DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents xDesc As DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents DataGridTextBoxColumn1 As DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents DataGridTextBoxColumn2 As DataGridTextBoxColumnNoActiveCell
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtEmp As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbEmpImg As System.Windows.Forms.ComboBox
+    Friend WithEvents picEmp As System.Windows.Forms.PictureBox
+    Friend WithEvents lblDep As System.Windows.Forms.Label
+    Friend WithEvents lblPue As System.Windows.Forms.Label
+    Friend WithEvents lblGpo As System.Windows.Forms.Label
+    Friend WithEvents imlToolBar As System.Windows.Forms.ImageList
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents txtNom As System.Windows.Forms.Label
+    Friend WithEvents txtPat As System.Windows.Forms.Label
+    Friend WithEvents txtMat As System.Windows.Forms.Label
+    Friend WithEvents txtPue As System.Windows.Forms.Label
+    Friend WithEvents txtDep As System.Windows.Forms.Label
+    Friend WithEvents txtGpo As System.Windows.Forms.Label
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblEnt As System.Windows.Forms.Label
+    Friend WithEvents lblSal As System.Windows.Forms.Label
+    Friend WithEvents lblHrs As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents fraEntrada As System.Windows.Forms.Label
+    Friend WithEvents fraSalida As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblFecha As System.Windows.Forms.Label
+    Friend WithEvents lblFecEnt As System.Windows.Forms.Label
+    Friend WithEvents dtpFec As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents fraFecSal As System.Windows.Forms.GroupBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents nudMin As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudHor As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NuevoToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GuardarToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PicLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents btnCanc As System.Windows.Forms.Button
+    Friend WithEvents btnGrabar As System.Windows.Forms.Button
+    Friend WithEvents lblHora As System.Windows.Forms.Label
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmEys_SalMan))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.cmbEmpImg = New System.Windows.Forms.ComboBox
+        Me.picEmp = New System.Windows.Forms.PictureBox
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox
+        Me.imlToolBar = New System.Windows.Forms.ImageList(Me.components)
+        Me.ErrorProv = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.txtEmp = New System.Windows.Forms.TextBox
+        Me.Label25 = New System.Windows.Forms.Label
+        Me.lblDep = New System.Windows.Forms.Label
+        Me.lblPue = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.Label28 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.lblGpo = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.txtNom = New System.Windows.Forms.Label
+        Me.txtPat = New System.Windows.Forms.Label
+        Me.txtMat = New System.Windows.Forms.Label
+        Me.txtPue = New System.Windows.Forms.Label
+        Me.txtDep = New System.Windows.Forms.Label
+        Me.txtGpo = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.lblEnt = New System.Windows.Forms.Label
+        Me.lblSal = New System.Windows.Forms.Label
+        Me.lblHrs = New System.Windows.Forms.Label
+        Me.lblFecha = New System.Windows.Forms.Label
+        Me.lblFecEnt = New System.Windows.Forms.Label
+        Me.dtpFec = New System.Windows.Forms.DateTimePicker
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.btnCanc = New System.Windows.Forms.Button
+        Me.btnGrabar = New System.Windows.Forms.Button
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.GroupBox6 = New System.Windows.Forms.GroupBox
+        Me.GroupBox7 = New System.Windows.Forms.GroupBox
+        Me.PictureBox3 = New System.Windows.Forms.PictureBox
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.PictureBox2 = New System.Windows.Forms.PictureBox
+        Me.PictureBox4 = New System.Windows.Forms.PictureBox
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.fraEntrada = New System.Windows.Forms.Label
+        Me.fraSalida = New System.Windows.Forms.Label
+        Me.lblHora = New System.Windows.Forms.Label
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.fraFecSal = New System.Windows.Forms.GroupBox
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.nudMin = New System.Windows.Forms.NumericUpDown
+        Me.nudHor = New System.Windows.Forms.NumericUpDown
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
+        Me.NuevoToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.GuardarToolStripButton = New System.Windows.Forms.ToolStripButton
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
+        Me.PicLogo = New System.Windows.Forms.PictureBox
+        Me.GroupBox1.SuspendLayout()
+        CType(Me.picEmp, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox2.SuspendLayout()
+        Me.GroupBox6.SuspendLayout()
+        Me.GroupBox7.SuspendLayout()
+        CType(Me.PictureBox3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox3.SuspendLayout()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PictureBox4, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox4.SuspendLayout()
+        Me.GroupBox5.SuspendLayout()
+        Me.fraFecSal.SuspendLayout()
+        CType(Me.nudMin, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nudHor, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ToolStrip1.SuspendLayout()
+        CType(Me.PicLogo, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.cmbEmpImg)
+        Me.GroupBox1.Controls.Add(Me.picEmp)
+        Me.GroupBox1.Controls.Add(Me.PictureBox1)
+        Me.GroupBox1.Location = New System.Drawing.Point(488, 15)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(168, 184)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        '
+        'cmbEmpImg
+        '
+        Me.cmbEmpImg.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbEmpImg.Location = New System.Drawing.Point(8, 152)
+        Me.cmbEmpImg.MaxLength = 80
+        Me.cmbEmpImg.Name = "cmbEmpImg"
+        Me.cmbEmpImg.Size = New System.Drawing.Size(152, 21)
+        Me.cmbEmpImg.TabIndex = 0
+        Me.ToolTip1.SetToolTip(Me.cmbEmpImg, "Imagen del empleado")
+        '
+        'picEmp
+        '
+        Me.picEmp.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.picEmp.Location = New System.Drawing.Point(8, 16)
+        Me.picEmp.Name = "picEmp"
+        Me.picEmp.Size = New System.Drawing.Size(152, 136)
+        Me.picEmp.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.picEmp.TabIndex = 61
+        Me.picEmp.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.picEmp, "Clic para maximizar imágen")
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.Location = New System.Drawing.Point(61, 348)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(16, 16)
+        Me.PictureBox1.TabIndex = 128
+        Me.PictureBox1.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.PictureBox1, "El precio de venta se actualiza automáticamente por la interfase argus")
+        '
+        'imlToolBar
+        '
+        Me.imlToolBar.ImageStream = CType(resources.GetObject("imlToolBar.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.imlToolBar.TransparentColor = System.Drawing.Color.Transparent
+        Me.imlToolBar.Images.SetKeyName(0, "")
+        Me.imlToolBar.Images.SetKeyName(1, "")
+        Me.imlToolBar.Images.SetKeyName(2, "")
+        Me.imlToolBar.Images.SetKeyName(3, "")
+        Me.imlToolBar.Images.SetKeyName(4, "")
+        Me.imlToolBar.Images.SetKeyName(5, "")
+        Me.imlToolBar.Images.SetKeyName(6, "")
+        Me.imlToolBar.Images.SetKeyName(7, "")
+        Me.imlToolBar.Images.SetKeyName(8, "")
+        Me.imlToolBar.Images.SetKeyName(9, "")
+        Me.imlToolBar.Images.SetKeyName(10, "")
+        Me.imlToolBar.Images.SetKeyName(11, "")
+        Me.imlToolBar.Images.SetKeyName(12, "")
+        Me.imlToolBar.Images.SetKeyName(13, "")
+        Me.imlToolBar.Images.SetKeyName(14, "")
+        Me.imlToolBar.Images.SetKeyName(15, "")
+        Me.imlToolBar.Images.SetKeyName(16, "")
+        Me.imlToolBar.Images.SetKeyName(17, "")
+        Me.imlToolBar.Images.SetKeyName(18, "")
+        Me.imlToolBar.Images.SetKeyName(19, "WATCH.BMP")
+        '
+        'ErrorProv
+        '
+        Me.ErrorProv.ContainerControl = Me
+        '
+        'txtEmp
+        '
+        Me.txtEmp.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtEmp.Location = New System.Drawing.Point(61, 27)
+        Me.txtEmp.MaxLength = 5
+        Me.txtEmp.Name = "txtEmp"
+        Me.txtEmp.Size = New System.Drawing.Size(67, 31)
+        Me.txtEmp.TabIndex = 0
+        Me.txtEmp.Text = "00025"
+        Me.txtEmp.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.ToolTip1.SetToolTip(Me.txtEmp, "Clic derecho para consultar empleados")
+        '
+        'Label25
+        '
+        Me.Label25.Location = New System.Drawing.Point(8, 16)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(160, 16)
+        Me.Label25.TabIndex = 30
+        Me.Label25.Text = "Nombre "
+        Me.ToolTip1.SetToolTip(Me.Label25, "Nombre del empleado")
+        '
+        'lblDep
+        '
+        Me.lblDep.Location = New System.Drawing.Point(256, 32)
+        Me.lblDep.Name = "lblDep"
+        Me.lblDep.Size = New System.Drawing.Size(184, 19)
+        Me.lblDep.TabIndex = 80
+        Me.lblDep.Text = "SISTEMAS"
+        Me.lblDep.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ToolTip1.SetToolTip(Me.lblDep, "Descripción del departamento")
+        '
+        'lblPue
+        '
+        Me.lblPue.Location = New System.Drawing.Point(40, 32)
+        Me.lblPue.Name = "lblPue"
+        Me.lblPue.Size = New System.Drawing.Size(184, 19)
+        Me.lblPue.TabIndex = 83
+        Me.lblPue.Text = "GERENTE GENERAL"
+        Me.lblPue.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ToolTip1.SetToolTip(Me.lblPue, "Descripción del puesto")
+        '
+        'Label11
+        '
+        Me.Label11.Location = New System.Drawing.Point(168, 16)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(152, 16)
+        Me.Label11.TabIndex = 50
+        Me.Label11.Text = "Apellido paterno"
+        Me.ToolTip1.SetToolTip(Me.Label11, "Apellido paterno del empleado")
+        '
+        'Label12
+        '
+        Me.Label12.Location = New System.Drawing.Point(320, 16)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(152, 16)
+        Me.Label12.TabIndex = 51
+        Me.Label12.Text = "Apellido materno"
+        Me.ToolTip1.SetToolTip(Me.Label12, "Apellido materno del empleado")
+        '
+        'Label28
+        '
+        Me.Label28.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.Label28.Location = New System.Drawing.Point(8, 16)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(216, 16)
+        Me.Label28.TabIndex = 85
+        Me.Label28.Text = "Puesto"
+        Me.ToolTip1.SetToolTip(Me.Label28, "Puesto en la empresa")
+        '
+        'Label8
+        '
+        Me.Label8.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.Label8.Location = New System.Drawing.Point(224, 16)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(216, 16)
+        Me.Label8.TabIndex = 86
+        Me.Label8.Text = "Departamento"
+        Me.ToolTip1.SetToolTip(Me.Label8, "Departamento")
+        '
+        'Label1
+        '
+        Me.Label1.ImageAlign = System.Drawing.ContentAlignment.TopLeft
+        Me.Label1.Location = New System.Drawing.Point(440, 16)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(200, 16)
+        Me.Label1.TabIndex = 88
+        Me.Label1.Text = "Grupo"
+        Me.ToolTip1.SetToolTip(Me.Label1, "Grupo")
+        '
+        'lblGpo
+        '
+        Me.lblGpo.Location = New System.Drawing.Point(472, 32)
+        Me.lblGpo.Name = "lblGpo"
+        Me.lblGpo.Size = New System.Drawing.Size(168, 19)
+        Me.lblGpo.TabIndex = 89
+        Me.lblGpo.Text = "MEXICALI"
+        Me.lblGpo.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ToolTip1.SetToolTip(Me.lblGpo, "Descripción del grupo")
+        '
+        'Label5
+        '
+        Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.Blue
+        Me.Label5.Location = New System.Drawing.Point(61, 11)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(67, 16)
+        Me.Label5.TabIndex = 30
+        Me.Label5.Text = "Empleado"
+        Me.ToolTip1.SetToolTip(Me.Label5, "Número de empleado")
+        '
+        'txtNom
+        '
+        Me.txtNom.Location = New System.Drawing.Point(8, 32)
+        Me.txtNom.Name = "txtNom"
+        Me.txtNom.Size = New System.Drawing.Size(160, 19)
+        Me.txtNom.TabIndex = 84
+        Me.txtNom.Text = "JUAN CARLOS"
+        Me.txtNom.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ToolTip1.SetToolTip(Me.txtNom, "Nombre del empleado")
+        '
+        'txtPat
+        '
+        Me.txtPat.Location = New System.Drawing.Point(168, 32)
+        Me.txtPat.Name = "txtPat"
+        Me.txtPat.Size = New System.Drawing.Size(152, 19)
+        Me.txtPat.TabIndex = 85
+        Me.txtPat.Text = "PEREZ"
+        Me.txtPat.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ToolTip1.SetToolTip(Me.txtPat, "Apellido paterno")
+        '
+        'txtMat
+        '
+        Me.txtMat.Location = New System.Drawing.Point(320, 32)
+        Me.txtMat.Name = "txtMat"
+        Me.txtMat.Size = New System.Drawing.Size(152, 19)
+        Me.txtMat.TabIndex = 86
+        Me.txtMat.Text = "LOPEZ"
+        Me.txtMat.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.ToolTip1.SetToolTip(Me.txtMat, "Apellido materno")
+        '
+        'txtPue
+        '
+        Me.txtPue.Location = New System.Drawing.Point(8, 32)
+        Me.txtPue.Name = "txtPue"
+        Me.txtPue.Size = New System.Drawing.Size(32, 19)
+        Me.txtPue.TabIndex = 87
+        Me.txtPue.Text = "005"
+        Me.txtPue.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.txtPue, "Puesto")
+        '
+        'txtDep
+        '
+        Me.txtDep.Location = New System.Drawing.Point(224, 32)
+        Me.txtDep.Name = "txtDep"
+        Me.txtDep.Size = New System.Drawing.Size(32, 19)
+        Me.txtDep.TabIndex = 88
+        Me.txtDep.Text = "005"
+        Me.txtDep.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.txtDep, "Departamento")
+        '
+        'txtGpo
+        '
+        Me.txtGpo.Location = New System.Drawing.Point(440, 32)
+        Me.txtGpo.Name = "txtGpo"
+        Me.txtGpo.Size = New System.Drawing.Size(32, 19)
+        Me.txtGpo.TabIndex = 89
+        Me.txtGpo.Text = "005"
+        Me.txtGpo.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.txtGpo, "Grupo")
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(7, 16)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(56, 16)
+        Me.Label2.TabIndex = 39
+        Me.Label2.Text = "Entrada"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.ToolTip1.SetToolTip(Me.Label2, "Hora de Entrada")
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(63, 16)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(56, 16)
+        Me.Label3.TabIndex = 40
+        Me.Label3.Text = "Salida"
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.ToolTip1.SetToolTip(Me.Label3, "Hora de Salida")
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(119, 16)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(56, 16)
+        Me.Label4.TabIndex = 41
+        Me.Label4.Text = "Horas"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.ToolTip1.SetToolTip(Me.Label4, "Horas trabajadas")
+        '
+        'lblEnt
+        '
+        Me.lblEnt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblEnt.Location = New System.Drawing.Point(7, 32)
+        Me.lblEnt.Name = "lblEnt"
+        Me.lblEnt.Size = New System.Drawing.Size(56, 19)
+        Me.lblEnt.TabIndex = 85
+        Me.lblEnt.Text = "12:05"
+        Me.lblEnt.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.lblEnt, "Hora de entrada")
+        '
+        'lblSal
+        '
+        Me.lblSal.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblSal.Location = New System.Drawing.Point(63, 32)
+        Me.lblSal.Name = "lblSal"
+        Me.lblSal.Size = New System.Drawing.Size(56, 19)
+        Me.lblSal.TabIndex = 86
+        Me.lblSal.Text = "12:05"
+        Me.lblSal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.lblSal, "Hora de Salida")
+        '
+        'lblHrs
+        '
+        Me.lblHrs.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblHrs.Location = New System.Drawing.Point(119, 32)
+        Me.lblHrs.Name = "lblHrs"
+        Me.lblHrs.Size = New System.Drawing.Size(56, 19)
+        Me.lblHrs.TabIndex = 87
+        Me.lblHrs.Text = "12:05"
+        Me.lblHrs.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.lblHrs, "Horas Trabajadas")
+        '
+        'lblFecha
+        '
+        Me.lblFecha.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblFecha.ForeColor = System.Drawing.Color.Blue
+        Me.lblFecha.Location = New System.Drawing.Point(496, 265)
+        Me.lblFecha.Name = "lblFecha"
+        Me.lblFecha.Size = New System.Drawing.Size(160, 33)
+        Me.lblFecha.TabIndex = 56
+        Me.lblFecha.Text = "27/07/2010"
+        Me.lblFecha.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.lblFecha, "Fecha de hoy")
+        '
+        'lblFecEnt
+        '
+        Me.lblFecEnt.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblFecEnt.ForeColor = System.Drawing.Color.Blue
+        Me.lblFecEnt.Location = New System.Drawing.Point(142, 387)
+        Me.lblFecEnt.Name = "lblFecEnt"
+        Me.lblFecEnt.Size = New System.Drawing.Size(256, 35)
+        Me.lblFecEnt.TabIndex = 57
+        Me.lblFecEnt.Text = "27/07/2010"
+        Me.lblFecEnt.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.lblFecEnt, "Fecha de hoy")
+        Me.lblFecEnt.Visible = False
+        '
+        'dtpFec
+        '
+        Me.dtpFec.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpFec.Format = System.Windows.Forms.DateTimePickerFormat.Short
+        Me.dtpFec.Location = New System.Drawing.Point(6, 28)
+        Me.dtpFec.Name = "dtpFec"
+        Me.dtpFec.Size = New System.Drawing.Size(138, 31)
+        Me.dtpFec.TabIndex = 68
+        Me.ToolTip1.SetToolTip(Me.dtpFec, "Fecha de salida")
+        Me.dtpFec.Value = New Date(2000, 1, 1, 10, 39, 0, 0)
+        '
+        'Label6
+        '
+        Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.Location = New System.Drawing.Point(15, 7)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(108, 16)
+        Me.Label6.TabIndex = 70
+        Me.Label6.Text = "Fecha de salida"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.ToolTip1.SetToolTip(Me.Label6, "Fecha de salida")
+        '
+        'btnCanc
+        '
+        Me.btnCanc.BackgroundImage = CType(resources.GetObject("btnCanc.BackgroundImage"), System.Drawing.Image)
+        Me.btnCanc.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.btnCanc.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCanc.ForeColor = System.Drawing.SystemColors.Window
+        Me.btnCanc.Location = New System.Drawing.Point(413, 420)
+        Me.btnCanc.Name = "btnCanc"
+        Me.btnCanc.Size = New System.Drawing.Size(120, 65)
+        Me.btnCanc.TabIndex = 192
+        Me.btnCanc.Text = "Cancelar"
+        Me.ToolTip1.SetToolTip(Me.btnCanc, "Grabar")
+        '
+        'btnGrabar
+        '
+        Me.btnGrabar.BackgroundImage = CType(resources.GetObject("btnGrabar.BackgroundImage"), System.Drawing.Image)
+        Me.btnGrabar.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.btnGrabar.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnGrabar.ForeColor = System.Drawing.SystemColors.Window
+        Me.btnGrabar.Location = New System.Drawing.Point(548, 422)
+        Me.btnGrabar.Name = "btnGrabar"
+        Me.btnGrabar.Size = New System.Drawing.Size(120, 65)
+        Me.btnGrabar.TabIndex = 193
+        Me.btnGrabar.Text = "Registrar"
+        Me.ToolTip1.SetToolTip(Me.btnGrabar, "Grabar")
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.txtNom)
+        Me.GroupBox2.Controls.Add(Me.Label25)
+        Me.GroupBox2.Controls.Add(Me.Label11)
+        Me.GroupBox2.Controls.Add(Me.Label12)
+        Me.GroupBox2.Controls.Add(Me.txtPat)
+        Me.GroupBox2.Controls.Add(Me.txtMat)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 135)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(480, 64)
+        Me.GroupBox2.TabIndex = 1
+        Me.GroupBox2.TabStop = False
+        '
+        'GroupBox6
+        '
+        Me.GroupBox6.Controls.Add(Me.lblGpo)
+        Me.GroupBox6.Controls.Add(Me.Label1)
+        Me.GroupBox6.Controls.Add(Me.Label8)
+        Me.GroupBox6.Controls.Add(Me.Label28)
+        Me.GroupBox6.Controls.Add(Me.lblPue)
+        Me.GroupBox6.Controls.Add(Me.lblDep)
+        Me.GroupBox6.Controls.Add(Me.txtPue)
+        Me.GroupBox6.Controls.Add(Me.txtDep)
+        Me.GroupBox6.Controls.Add(Me.txtGpo)
+        Me.GroupBox6.Location = New System.Drawing.Point(8, 199)
+        Me.GroupBox6.Name = "GroupBox6"
+        Me.GroupBox6.Size = New System.Drawing.Size(648, 64)
+        Me.GroupBox6.TabIndex = 4
+        Me.GroupBox6.TabStop = False
+        '
+        'GroupBox7
+        '
+        Me.GroupBox7.Controls.Add(Me.lblHrs)
+        Me.GroupBox7.Controls.Add(Me.lblSal)
+        Me.GroupBox7.Controls.Add(Me.Label4)
+        Me.GroupBox7.Controls.Add(Me.Label3)
+        Me.GroupBox7.Controls.Add(Me.Label2)
+        Me.GroupBox7.Controls.Add(Me.lblEnt)
+        Me.GroupBox7.Location = New System.Drawing.Point(297, 71)
+        Me.GroupBox7.Name = "GroupBox7"
+        Me.GroupBox7.Size = New System.Drawing.Size(183, 64)
+        Me.GroupBox7.TabIndex = 0
+        Me.GroupBox7.TabStop = False
+        '
+        'PictureBox3
+        '
+        Me.PictureBox3.Image = CType(resources.GetObject("PictureBox3.Image"), System.Drawing.Image)
+        Me.PictureBox3.Location = New System.Drawing.Point(20, 35)
+        Me.PictureBox3.Name = "PictureBox3"
+        Me.PictureBox3.Size = New System.Drawing.Size(24, 16)
+        Me.PictureBox3.TabIndex = 37
+        Me.PictureBox3.TabStop = False
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.PictureBox2)
+        Me.GroupBox3.Controls.Add(Me.PictureBox4)
+        Me.GroupBox3.Location = New System.Drawing.Point(8, 15)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(472, 56)
+        Me.GroupBox3.TabIndex = 48
+        Me.GroupBox3.TabStop = False
+        '
+        'PictureBox2
+        '
+        Me.PictureBox2.Image = CType(resources.GetObject("PictureBox2.Image"), System.Drawing.Image)
+        Me.PictureBox2.Location = New System.Drawing.Point(112, 16)
+        Me.PictureBox2.Name = "PictureBox2"
+        Me.PictureBox2.Size = New System.Drawing.Size(328, 32)
+        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.PictureBox2.TabIndex = 0
+        Me.PictureBox2.TabStop = False
+        '
+        'PictureBox4
+        '
+        Me.PictureBox4.Image = CType(resources.GetObject("PictureBox4.Image"), System.Drawing.Image)
+        Me.PictureBox4.Location = New System.Drawing.Point(24, 16)
+        Me.PictureBox4.Name = "PictureBox4"
+        Me.PictureBox4.Size = New System.Drawing.Size(32, 32)
+        Me.PictureBox4.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.PictureBox4.TabIndex = 49
+        Me.PictureBox4.TabStop = False
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.Controls.Add(Me.Label5)
+        Me.GroupBox4.Controls.Add(Me.PictureBox3)
+        Me.GroupBox4.Controls.Add(Me.txtEmp)
+        Me.GroupBox4.Location = New System.Drawing.Point(8, 71)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(283, 64)
+        Me.GroupBox4.TabIndex = 49
+        Me.GroupBox4.TabStop = False
+        '
+        'fraEntrada
+        '
+        Me.fraEntrada.Image = CType(resources.GetObject("fraEntrada.Image"), System.Drawing.Image)
+        Me.fraEntrada.Location = New System.Drawing.Point(187, 279)
+        Me.fraEntrada.Name = "fraEntrada"
+        Me.fraEntrada.Size = New System.Drawing.Size(176, 40)
+        Me.fraEntrada.TabIndex = 50
+        '
+        'fraSalida
+        '
+        Me.fraSalida.Image = CType(resources.GetObject("fraSalida.Image"), System.Drawing.Image)
+        Me.fraSalida.Location = New System.Drawing.Point(187, 277)
+        Me.fraSalida.Name = "fraSalida"
+        Me.fraSalida.Size = New System.Drawing.Size(176, 40)
+        Me.fraSalida.TabIndex = 51
+        '
+        'lblHora
+        '
+        Me.lblHora.Font = New System.Drawing.Font("Arial", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblHora.ForeColor = System.Drawing.Color.Blue
+        Me.lblHora.Location = New System.Drawing.Point(496, 298)
+        Me.lblHora.Name = "lblHora"
+        Me.lblHora.Size = New System.Drawing.Size(160, 33)
+        Me.lblHora.TabIndex = 52
+        Me.lblHora.Text = "12:50:25 p.m."
+        Me.lblHora.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Timer1
+        '
+        Me.Timer1.Interval = 1000
+        '
+        'GroupBox5
+        '
+        Me.GroupBox5.Controls.Add(Me.Label13)
+        Me.GroupBox5.Controls.Add(Me.Label10)
+        Me.GroupBox5.Controls.Add(Me.lblFecha)
+        Me.GroupBox5.Controls.Add(Me.GroupBox7)
+        Me.GroupBox5.Controls.Add(Me.fraEntrada)
+        Me.GroupBox5.Controls.Add(Me.fraSalida)
+        Me.GroupBox5.Controls.Add(Me.lblHora)
+        Me.GroupBox5.Controls.Add(Me.GroupBox4)
+        Me.GroupBox5.Controls.Add(Me.GroupBox3)
+        Me.GroupBox5.Controls.Add(Me.GroupBox1)
+        Me.GroupBox5.Controls.Add(Me.GroupBox2)
+        Me.GroupBox5.Controls.Add(Me.GroupBox6)
+        Me.GroupBox5.Location = New System.Drawing.Point(12, 47)
+        Me.GroupBox5.Name = "GroupBox5"
+        Me.GroupBox5.Size = New System.Drawing.Size(670, 336)
+        Me.GroupBox5.TabIndex = 53
+        Me.GroupBox5.TabStop = False
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.Location = New System.Drawing.Point(16, 293)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(123, 13)
+        Me.Label13.TabIndex = 58
+        Me.Label13.Text = "Sólo personal autorizado"
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.ForeColor = System.Drawing.Color.Red
+        Me.Label10.Location = New System.Drawing.Point(16, 277)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(127, 16)
+        Me.Label10.TabIndex = 57
+        Me.Label10.Text = "SALIDA MANUAL"
+        '
+        'fraFecSal
+        '
+        Me.fraFecSal.Controls.Add(Me.Label6)
+        Me.fraFecSal.Controls.Add(Me.Label7)
+        Me.fraFecSal.Controls.Add(Me.dtpFec)
+        Me.fraFecSal.Controls.Add(Me.nudMin)
+        Me.fraFecSal.Controls.Add(Me.nudHor)
+        Me.fraFecSal.Location = New System.Drawing.Point(142, 419)
+        Me.fraFecSal.Name = "fraFecSal"
+        Me.fraFecSal.Size = New System.Drawing.Size(256, 66)
+        Me.fraFecSal.TabIndex = 117
+        Me.fraFecSal.TabStop = False
+        Me.fraFecSal.Visible = False
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.Location = New System.Drawing.Point(149, 8)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(84, 16)
+        Me.Label7.TabIndex = 4
+        Me.Label7.Text = " Hor          Min"
+        '
+        'nudMin
+        '
+        Me.nudMin.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.nudMin.Location = New System.Drawing.Point(199, 28)
+        Me.nudMin.Maximum = New Decimal(New Integer() {59, 0, 0, 0})
+        Me.nudMin.Name = "nudMin"
+        Me.nudMin.Size = New System.Drawing.Size(48, 31)
+        Me.nudMin.TabIndex = 2
+        Me.nudMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'nudHor
+        '
+        Me.nudHor.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.nudHor.Location = New System.Drawing.Point(146, 28)
+        Me.nudHor.Maximum = New Decimal(New Integer() {23, 0, 0, 0})
+        Me.nudHor.Name = "nudHor"
+        Me.nudHor.Size = New System.Drawing.Size(48, 31)
+        Me.nudHor.TabIndex = 1
+        Me.nudHor.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.ForeColor = System.Drawing.Color.MediumBlue
+        Me.Label9.Location = New System.Drawing.Point(62, 392)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(75, 24)
+        Me.Label9.TabIndex = 118
+        Me.Label9.Text = "Entrada"
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.ImageScalingSize = New System.Drawing.Size(22, 22)
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator2, Me.NuevoToolStripButton, Me.GuardarToolStripButton, Me.ToolStripSeparator1})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(694, 44)
+        Me.ToolStrip1.TabIndex = 172
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 44)
+        '
+        'NuevoToolStripButton
+        '
+        Me.NuevoToolStripButton.Image = CType(resources.GetObject("NuevoToolStripButton.Image"), System.Drawing.Image)
+        Me.NuevoToolStripButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.NuevoToolStripButton.Name = "NuevoToolStripButton"
+        Me.NuevoToolStripButton.Size = New System.Drawing.Size(57, 41)
+        Me.NuevoToolStripButton.Text = "&Cancelar"
+        Me.NuevoToolStripButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'GuardarToolStripButton
+        '
+        Me.GuardarToolStripButton.Image = CType(resources.GetObject("GuardarToolStripButton.Image"), System.Drawing.Image)
+        Me.GuardarToolStripButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.GuardarToolStripButton.Name = "GuardarToolStripButton"
+        Me.GuardarToolStripButton.Size = New System.Drawing.Size(57, 41)
+        Me.GuardarToolStripButton.Text = "&Registrar"
+        Me.GuardarToolStripButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 44)
+        '
+        'PicLogo
+        '
+        Me.PicLogo.Image = CType(resources.GetObject("PicLogo.Image"), System.Drawing.Image)
+        Me.PicLogo.Location = New System.Drawing.Point(12, 465)
+        Me.PicLogo.Name = "PicLogo"
+        Me.PicLogo.Size = New System.Drawing.Size(52, 22)
+        Me.PicLogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.PicLogo.TabIndex = 191
+        Me.PicLogo.TabStop = False
+        '
+        'frmEys_SalMan
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(694, 499)
+        Me.Controls.Add(Me.btnGrabar)
+        Me.Controls.Add(Me.btnCanc)
+        Me.Controls.Add(Me.PicLogo)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.Label9)
+        Me.Controls.Add(Me.lblFecEnt)
+        Me.Controls.Add(Me.fraFecSal)
+        Me.Controls.Add(Me.GroupBox5)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmEys_SalMan"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Sistema Entradas y Salidas - Registro de Salida Manual"
+        Me.GroupBox1.ResumeLayout(False)
+        CType(Me.picEmp, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ErrorProv, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox6.ResumeLayout(False)
+        Me.GroupBox7.ResumeLayout(False)
+        CType(Me.PictureBox3, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox3.ResumeLayout(False)
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PictureBox4, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox4.PerformLayout()
+        Me.GroupBox5.ResumeLayout(False)
+        Me.GroupBox5.PerformLayout()
+        Me.fraFecSal.ResumeLayout(False)
+        Me.fraFecSal.PerformLayout()
+        CType(Me.nudMin, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nudHor, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        CType(Me.PicLogo, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class

@@ -1,0 +1,75 @@
+using System;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.ComponentModel;
+using System.Windows.Forms;
+
+namespace RenviNia.AT7
+{
+	/// <summary>
+	/// List box that paints the parent's background image behind gold item text, so it appears
+	/// transparent.
+	/// </summary>
+	public class AlphaListBox : ListBox
+	{
+        public Bitmap bmBackground;
+		private System.ComponentModel.Container components = null;
+
+        public AlphaListBox()
+        {
+            // Требуется для поддержки конструктора Windows.Forms
+            InitializeComponent();
+
+            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
+            this.Cursor = Cursors.Hand;
+
+        }
+
+        protected override void Dispose( bool disposing )
+		{
+			if( disposing )
+				if (components != null)
+					components.Dispose();
+			
+			base.Dispose( disposing );
+		}
+
+        private void InitializeComponent()
+        {
+            this.SelectionMode = System.Windows.Forms.SelectionMode.None;
+            this.DrawItem += new System.Windows.Forms.DrawItemEventHandler(this.AlphaListBox_DrawItem);
+        }
+
+        protected override void OnPaint(PaintEventArgs pea)
+        {
+            // The parent background slice is cut once at the current position. After a move or
+            // resize it stays stale until bmBackground is set back to null. Parent.BackgroundImage
+            // must not be null here.
+            if (bmBackground == null)
+            {
+                Rectangle bAreaP = new Rectangle(this.Left, this.Top, this.ClientSize.Width, this.ClientSize.Height);
+                bmBackground = new Bitmap(Parent.BackgroundImage).Clone(bAreaP, Parent.BackgroundImage.PixelFormat);
+            }
+
+            Rectangle targetRect = new Rectangle(0, pea.ClipRectangle.Top, this.ClientSize.Width, pea.ClipRectangle.Height);
+            GraphicsUnit unit = GraphicsUnit.Pixel;
+
+            pea.Graphics.DrawImage(bmBackground, pea.ClipRectangle, targetRect, unit);
+        }
+
+        private void AlphaListBox_DrawItem(object sender, System.Windows.Forms.DrawItemEventArgs e)
+        {
+            Rectangle targetRect = new Rectangle(this.Left, this.Top + e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);
+            GraphicsUnit unit = GraphicsUnit.Pixel;
+
+            // The parent's background is redrawn under the item before the text, so earlier text
+            // does not show through.
+            e.Graphics.DrawImage(Parent.BackgroundImage, e.Bounds, targetRect, unit);
+
+            if (e.Index < this.Items.Count)
+                e.Graphics.DrawString(this.Items[e.Index].ToString(),
+                    this.Font, Brushes.Gold, e.Bounds.Left, e.Bounds.Top);
+        }
+
+    }
+}
