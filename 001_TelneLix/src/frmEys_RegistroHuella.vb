@@ -785,7 +785,7 @@ Public Class frmEys_RegistroHuella
                 PreparaStr(strFsaG) & "," & _
                 PreparaStr(strHen) & "," & _
                 PreparaStr("XXXXX") & "," & _
-                PreparaStr(strHtr) & _
+                PreparaStr(strHtr) & "," & PreparaStr("0") & "," & PreparaStr(modClaveLoc) & _
                 ")"
                 dapEys.UpdateCommand = New SqlClient.SqlCommand(strEys, cnnBDNom)
                 strDatos = strEys

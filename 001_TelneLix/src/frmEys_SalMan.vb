@@ -901,45 +901,7 @@ Partial Public Class frmEys_SalMan
                 ' The exit defaults to now. lblEnt shows the entry with seconds, while the hours
                 ' use only HH:mm.
                 datFsa = Now
-                strFsaG = Format(datFsa, "yyyyMMdd HH:mm:ss").ToString
-
-                lblEnt.Text = Format(datFen, "HH:mm:ss").ToString
-                lblSal.Text = Format(datFsa, "HH:mm").ToString
-                strHor = Format(datFsa, "HH").ToString
-                StrMin = Format(datFsa, "mm").ToString
-                strHrs = strHor & StrMin
-
-                decHor1 = CDec(Mid(strHen, 1, 2)) + (CDec(Mid(strHen, 3, 2)) / 60)
-                decHor2 = CDec(Mid(strHrs, 1, 2)) + (CDec(Mid(strHrs, 3, 2)) / 60)
-                If decHor1 > decHor2 Then
-                    decHrsTra = 24 - decHor1 + decHor2
-                Else
-                    decHrsTra = decHor2 - decHor1
-                End If
-                decHtr = Int(decHrsTra)
-                decMtr = Int((decHrsTra - Int(decHrsTra)) * 60)
-                strHtr = (StrDup(2 - Len(decHtr.ToString), "0")) + (decHtr.ToString)
-                strMtr = (StrDup(2 - Len(decMtr.ToString), "0")) + (decMtr.ToString)
-                strHrsTra = strHtr & strMtr
-                strHtr = DateDiff(DateInterval.Hour, datFen, datFsa).ToString
-                decHtr = strHtr
-                strMtr = DateDiff(DateInterval.Minute, datFen, datFsa).ToString
-                strMtr = CDec(strMtr) - (CDec(strHtr) * 60)
-                decMtr = strMtr
-                If decHtr > 99 Then
-                    decHtr = 99
-                    decMtr = 59
-                Else
-                    If decMtr > 59 Then
-                        decMtr = 59
-                    End If
-                End If
-                strHtr = (StrDup(2 - Len(decHtr.ToString), "0")) + (decHtr.ToString)
-                strMtr = (StrDup(2 - Len(decMtr.ToString), "0")) + (decMtr.ToString)
-
-                ' lblHrs shows the date-based hours, which can differ from the clock-based
-                ' strHrsTra that Proceso_grabar saves.
-                lblHrs.Text = strHtr & ":" & strMtr
+                Exhibe_Horas()
                 lblFecEnt.Visible = True
                 Label9.Visible = True
                 lblFecEnt.Text = datFen.ToString
@@ -955,6 +917,60 @@ Partial Public Class frmEys_SalMan
                 txtEmp.Enabled = True
                 txtEmp.Focus()
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' Shows the exit held in datFsa and the hours worked since the entry.
+    ''' </summary>
+    Private Sub Exhibe_Horas()
+        strFsaG = Format(datFsa, "yyyyMMdd HH:mm:ss").ToString
+
+        lblEnt.Text = Format(datFen, "HH:mm:ss").ToString
+        lblSal.Text = Format(datFsa, "HH:mm").ToString
+        strHor = Format(datFsa, "HH").ToString
+        StrMin = Format(datFsa, "mm").ToString
+        strHrs = strHor & StrMin
+
+        decHor1 = CDec(Mid(strHen, 1, 2)) + (CDec(Mid(strHen, 3, 2)) / 60)
+        decHor2 = CDec(Mid(strHrs, 1, 2)) + (CDec(Mid(strHrs, 3, 2)) / 60)
+        If decHor1 > decHor2 Then
+            decHrsTra = 24 - decHor1 + decHor2
+        Else
+            decHrsTra = decHor2 - decHor1
+        End If
+        decHtr = Int(decHrsTra)
+        decMtr = Int((decHrsTra - Int(decHrsTra)) * 60)
+        strHtr = (StrDup(2 - Len(decHtr.ToString), "0")) + (decHtr.ToString)
+        strMtr = (StrDup(2 - Len(decMtr.ToString), "0")) + (decMtr.ToString)
+        strHrsTra = strHtr & strMtr
+        strHtr = DateDiff(DateInterval.Hour, datFen, datFsa).ToString
+        decHtr = strHtr
+        strMtr = DateDiff(DateInterval.Minute, datFen, datFsa).ToString
+        strMtr = CDec(strMtr) - (CDec(strHtr) * 60)
+        decMtr = strMtr
+        If decHtr > 99 Then
+            decHtr = 99
+            decMtr = 59
+        Else
+            If decMtr > 59 Then
+                decMtr = 59
+            End If
+        End If
+        strHtr = (StrDup(2 - Len(decHtr.ToString), "0")) + (decHtr.ToString)
+        strMtr = (StrDup(2 - Len(decMtr.ToString), "0")) + (decMtr.ToString)
+
+        ' lblHrs shows the date-based hours, which can differ from the clock-based
+        ' strHrsTra that Proceso_grabar saves.
+        lblHrs.Text = strHtr & ":" & strMtr
+    End Sub
+
+    ''' <summary>
+    ''' The exit chosen with dtpFec, nudHor and nudMin replaces the current time while an entry is shown.
+    ''' </summary>
+    Private Sub Actualizar_Salida()
+        If Not bolExisteEys Then Exit Sub
+        datFsa = dtpFec.Value.Date.AddHours(nudHor.Value).AddMinutes(nudMin.Value)
+        Exhibe_Horas()
     End Sub
 
     ''' <summary>
