@@ -1,0 +1,56 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the forms as a user does: keys typed into a control, and the answers to the message boxes
+''' and modal dialogs that open while an action runs.
+''' </summary>
+Public Module Ui
+
+    Public Sub Tecla(ByVal ctl As Control, ByVal k As Keys)
+        Invoca(ctl, "OnKeyDown", New KeyEventArgs(k))
+        Invoca(ctl, "OnKeyUp", New KeyEventArgs(k))
+    End Sub
+
+    Public Sub Escribe(ByVal ctl As Control, ByVal strTexto As String)
+        ctl.Text = strTexto
+        Tecla(ctl, Keys.Enter)
+        Application.DoEvents()
+    End Sub
+
+    Private Sub Invoca(ByVal ctl As Control, ByVal strMetodo As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(strMetodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {e})
+    End Sub
+
+    ''' <summary>
+    ''' Runs accion; each message box that opens meanwhile is answered with respuesta and its text
+    ''' returned; any other modal form is handed to modal.
+    ''' </summary>
+    Public Function Dialogos(ByVal accion As Action, Optional ByVal respuesta As DialogResult = DialogResult.OK,
+                             Optional ByVal modal As Action(Of Form) = Nothing) As List(Of String)
+        Dim textos As New List(Of String)
+        Dim vistos As New HashSet(Of Form)
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If Not frm.Modal OrElse vistos.Contains(frm) Then Continue For
+                                     vistos.Add(frm)
+                                     Dim fld As FieldInfo = frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                     If fld IsNot Nothing Then
+                                         textos.Add(CStr(fld.GetValue(frm)))
+                                         frm.DialogResult = respuesta
+                                     ElseIf modal IsNot Nothing Then
+                                         modal(frm)
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Try
+            accion()
+        Finally
+            tmr.Stop()
+            tmr.Dispose()
+        End Try
+        Return textos
+    End Function
+
+End Module
