@@ -100,6 +100,20 @@ namespace RenviNia.AT7
         }
 
         /// <summary>
+        /// GetName of every live entry, in slot order, so index i names the template at position i
+        /// of GetTemplateList.
+        /// </summary>
+        public string[] GetNameList(bool bAddFinger)
+        {
+            string[] nameList = new string[m_userCount];
+            for (int i = 0; i < m_userCount; i++)
+            {
+                nameList[i] = GetName(i, bAddFinger);
+            }
+            return nameList;
+        }
+
+        /// <summary>
         /// Returns a native array of m_userCount template pointers whose width matches the process,
         /// e.g. 3 users on 64-bit gives 24 bytes. The caller frees the array with FreeHGlobal but
         /// not the templates, which stay owned here and go stale after an update or delete.
