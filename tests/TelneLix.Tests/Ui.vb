@@ -11,6 +11,11 @@ Public Module Ui
         Invoca(ctl, "OnKeyUp", New KeyEventArgs(k))
     End Sub
 
+    Public Sub Clic(ByVal ctl As Control)
+        Invoca(ctl, "OnClick", EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
     Public Sub Escribe(ByVal ctl As Control, ByVal strTexto As String)
         ctl.Text = strTexto
         Tecla(ctl, Keys.Enter)
@@ -23,7 +28,8 @@ Public Module Ui
 
     ''' <summary>
     ''' Runs accion; each message box that opens meanwhile is answered with respuesta and its text
-    ''' returned; any other modal form is handed to modal.
+    ''' returned; any other modal form is handed to modal, after the tick, so that the message boxes it
+    ''' opens are answered too.
     ''' </summary>
     Public Function Dialogos(ByVal accion As Action, Optional ByVal respuesta As DialogResult = DialogResult.OK,
                              Optional ByVal modal As Action(Of Form) = Nothing) As List(Of String)
@@ -39,7 +45,7 @@ Public Module Ui
                                          textos.Add(CStr(fld.GetValue(frm)))
                                          frm.DialogResult = respuesta
                                      ElseIf modal IsNot Nothing Then
-                                         modal(frm)
+                                         frm.BeginInvoke(modal, frm)
                                      End If
                                  Next
                              End Sub
