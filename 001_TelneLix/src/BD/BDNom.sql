@@ -37,6 +37,9 @@
 -- NomFgr  SELECT * FROM NomFgr in frmEys_RegistroHuellaPdv.getfingersTable (775), rows read in
 --         VerificationControl_OnComplete (732-739): 0 NomFgr_Num employee number (CStr, padded
 --         to 5), 1-10 NomFgr_Dedo01..10 one template per finger (CType(..., Byte()), may be NULL)
+-- NomRep  custom employee reports, kept by frmEys_AltaRepPer and read by frmEys_ImpRepPer:
+--   0 NomRep_Cve  number 1-9 (frmEys_ImpReportes case 9 loads Empleados<n>.rpt)   1 NomRep_Tit title
+--   2 NomRep_VecCol  one "1"/"0" per NomEmp column by ordinal: the columns the report shows
 -- vwEys   made by frmEys_MenuPrincipal.6 Modifica_vwEys (345-353) at every start; shipped here
 --         with the same text so the reports find it before the menu's Load has run
 
@@ -209,6 +212,13 @@ CREATE TABLE NomFgr (
     NomFgr_Dedo08 image,
     NomFgr_Dedo09 image,
     NomFgr_Dedo10 image
+)
+GO
+
+CREATE TABLE NomRep (
+    NomRep_Cve char(1) PRIMARY KEY,
+    NomRep_Tit varchar(60),
+    NomRep_VecCol varchar(20)
 )
 GO
 
