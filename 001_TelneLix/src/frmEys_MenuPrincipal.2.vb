@@ -1,4 +1,50 @@
 Partial Public Class frmEys_MenuPrincipal
     Inherits System.Windows.Forms.Form
 
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Objetos de la forma: diálogos, clases de apoyo y de licencia, conexiones y adaptadores
+        frmMsgConecSql = New frmEys_MsgConectSql
+        frmAcceso = New frmEys_Acceso
+        frmAnoOperacion = New frmEys_AnoOperacion
+        frmfin = New frmEys_Fin
+        claValUtiKeyDoc = New claseValidaUtiKeyDoc
+        claValFormatoFecha = New claseValidarFormatoFecha
+        claLeerSSkey = New claseLeerSSkey
+        claLicMacAdr = New claseMacAdr
+        claLicMacAdrVista = New claseMacAdrVista
+        claLeerLicmacAdr = New claseLeerLicMacAdr
+        claLic = New claseLicenciamiento
+        claVersionAut = New claseVersionAutorizada
+        claManUsu = New claseManualUsuario
+        InstalaLicencia = New claseInstalaLicencia
+        FuncCls = New EncDecMD5
+        InstServSierra = New dllInstServSierra.claInstServSierra
+        ActualizaSsDat = New dllActualizaSsDat.claActSsDat
+        ActualizaSskey = New dllActualizaSsKey.claActSsKey
+        ActualizaBDNom = New dllActualizaBDNom.ClaActBDNom
+        cnnBDSEG = New SqlClient.SqlConnection
+        cnnBDNom = New SqlClient.SqlConnection
+        cnnBDOpe = New SqlClient.SqlConnection
+        cnnBDLoc = New SqlClient.SqlConnection
+        cnnBDAut = New SqlClient.SqlConnection
+        dapNom = New SqlClient.SqlDataAdapter
+        dapLoc = New SqlClient.SqlDataAdapter
+        dapParametros = New SqlClient.SqlDataAdapter
+        dapVersion = New SqlClient.SqlDataAdapter
+        dapLic = New SqlClient.SqlDataAdapter
+        dasNom = New DataSet
+        datNom = New DataTable
+        cmdNom = New SqlClient.SqlCommand
+        cmdLoc = New SqlClient.SqlCommand
+        cmdParametros = New SqlClient.SqlCommand
+        cmdVersion = New SqlClient.SqlCommand
+        cmdLic = New SqlClient.SqlCommand
+        cmdDatos = New SqlClient.SqlCommand
+    End Sub
+
 End Class

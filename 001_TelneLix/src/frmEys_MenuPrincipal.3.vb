@@ -521,7 +521,7 @@ Partial Public Class frmEys_MenuPrincipal
             If Mid$(modVecEys, 4, 1) = "1" Then
 
                 Cursor.Current = Cursors.WaitCursor
-                Dim frmAltMan As New frmEys_AltMan
+                Dim frmAltMan As New frmEys_SalMan
                 frmAltMan.ShowDialog()
                 Cursor.Current = Cursors.Default
 

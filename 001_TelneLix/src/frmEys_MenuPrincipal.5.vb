@@ -422,10 +422,10 @@ Partial Public Class frmEys_MenuPrincipal
         Cursor.Current = Cursors.WaitCursor
         If Mid(modVecEys, 3, 1) = "1" Then
             Cursor.Current = Cursors.WaitCursor
-            Dim frmForma As New frmEys_RegEntSalPdv
+            Dim frmForma As New frmEys_RegistroHuellaPdv
             frmForma.ShowDialog()
         Else
-            Dim frmForma As New frmEys_RegEntSal
+            Dim frmForma As New frmEys_RegistroHuella
             frmForma.ShowDialog()
         End If
         Cursor.Current = Cursors.Default

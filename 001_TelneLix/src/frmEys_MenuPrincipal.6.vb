@@ -65,10 +65,10 @@ Partial Public Class frmEys_MenuPrincipal
         ' which takes the Else branch.
         If Mid(modVecEys, 3, 1) = "1" Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-            Dim oMod As New frmEys_RegEntSalPdv
+            Dim oMod As New frmEys_RegistroHuellaPdv
             oMod.ShowDialog()
         Else
-            Dim oMod As New frmEys_RegEntSal
+            Dim oMod As New frmEys_RegistroHuella
             oMod.ShowDialog()
         End If
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -76,7 +76,7 @@ Partial Public Class frmEys_MenuPrincipal
 
     Private Sub AltaManualToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AltaManualToolStripMenuItem1.Click
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        Dim oMod As New frmEys_AltMan
+        Dim oMod As New frmEys_SalMan
         oMod.ShowDialog()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
@@ -283,7 +283,7 @@ Partial Public Class frmEys_MenuPrincipal
 
     Private Sub AltaHuellaDigitalToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AltaHuellaDigitalToolStripMenuItem1.Click
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        Dim oMod As New frmEys_AltaHuellaDigitalPdv()
+        Dim oMod As New frmEys_AltaHuellaDigital()
         oMod.ShowDialog()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
