@@ -73,7 +73,9 @@ namespace RenviNia.AT7
             {
                 regkey = Registry.LocalMachine;
                 subkey = regkey.OpenSubKey("Software\\Microsoft\\Windows\\CurrentVersion\\Explorer\\Shell Folders");
-                m_storagePath = (string)subkey.GetValue("Common AppData", "C:\\Documents and Settings\\All Users\\Application Data");
+                // Mono keeps no Shell Folders key; the framework names the same shared folder there.
+                m_storagePath = subkey == null ? Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
+                    : (string)subkey.GetValue("Common AppData", "C:\\Documents and Settings\\All Users\\Application Data");
                 m_storagePath += "\\RenviNia\\DemoDatabase";
             }
 
