@@ -554,7 +554,7 @@ Partial Public Class frmEys_MenuPrincipal
             ' is ignored. The record then shows "CS:Si".
             If mCerSes = 1 Then
                 Try
-                    Kill(Mid$(CurDir(), 1, 2) & "\SierraDocs\User.dat")
+                    Kill(Mid$(CurDir(), 1, 2) & "\VortanaDocs\User.dat")
                 Catch expFile As Exception
 
                 End Try
