@@ -290,6 +290,7 @@ Partial Public Class frmEys_MenuPrincipal
             modNumLoc = "000"
             modClaveLoc = "000"
             bolExisteRegistro = False
+            strClave = "0001"  'Registro de parámetros, como en frmEys_ManParametros
             cnnBDNom.ConnectionString = modstrcnnBDNom
             cnnBDNom.Open()
 
