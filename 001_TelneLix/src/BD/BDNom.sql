@@ -9,8 +9,10 @@
 --   0 NomEmp_Cve  key, 5 digits (txtEmp MaxLength 5)     1 fill-in
 --   2 NomEmp_Psw  NAME, GetString(2); UPDATE in frmEys_AltPsw 630, frmEys_AltaHuellaDigital 544
 --   3 NomEmp_Nom / 4 NomEmp_Pat / 5 NomEmp_Mat  GetString(3..5) name, surnames     6-11 fill-in
---   12 NomEmp_Img  GetString(12) image file name (cmbEmpImg MaxLength 80)          13-16 fill-in
+--   12 NomEmp_Img  GetString(12) image file name (cmbEmpImg MaxLength 80)          13-15 fill-in
+--   16 NomEmp_Ciu  key of NomCiu (frmEys_AltaCiudades keeps a city an employee has)
 --   17 NomEmp_Pue / 18 NomEmp_Dep / 19 NomEmp_Gpo  GetString(17..19) keys of NomPue/NomDep/NomGpo
+--         (frmEys_AltaPuestos/AltaDeptos/AltaGrupo keep a key an employee has)
 -- NomEys  positional INSERT (12 values) in frmEys_RegistroHuellaPdv.Proceso_grabar (568-579);
 --         column names from the UPDATEs (Pdv 548, SalMan 705, RegistroHuella 764), the DELETEs in
 --         frmEys_MenuPrincipal.3 481 / .5 340, the ALTER and vwEys in frmEys_MenuPrincipal.6 318-353
@@ -21,19 +23,26 @@
 --   8 NomEys_Hsa  exit HHmm, "XXXXX" while open     9 NomEys_Htr  hours worked HHmm
 --   10 NomEys_HorExt  decimal hours                 11 NomEys_Loc  char(3), as the ALTER adds it
 -- NomPue / NomDep / NomGpo  SELECT * ... WHERE NomXxx_Cve (NAME), GetString(1) description in
---         Leer_Pue/Leer_Dep/Leer_Gpo of the five forms above; NomPue_Des is NAMEd by vwEys
+--         Leer_Pue/Leer_Dep/Leer_Gpo of the five forms above; NomPue_Des is NAMEd by vwEys;
+--         kept by frmEys_AltaPuestos, frmEys_AltaDeptos, frmEys_AltaGrupo (frmEys_AltaCatalogo)
 --   0 NomXxx_Cve  key         1 NomXxx_Des  description
 -- NomCiu  catalog of cities: 0 NomCiu_Cve key, 1 NomCiu_Nom city, 2 NomCiu_Edo state (the forms
---         declare strCveCiu, strNomCiu, strNomEdo; no SQL of the first commit reads it)
+--         declare strCveCiu, strNomCiu, strNomEdo; no SQL of the first commit reads it); kept by
+--         frmEys_AltaCiudades
 -- NomLoc  SELECT * ... WHERE NomLoc_Cve (NAME) in frmEys_MenuPrincipal.4 Leer_Loc (385-400)
---   0 NomLoc_Cve  key ("000" = none)   1 NomLoc_Nom  name   2 NomLoc_Url  GetString(2) URL
--- vwLoc   SELECT * FROM vwLoc in frmEys_ManParametros.Consultar_Locs (274): NomLoc's columns
+--   0 NomLoc_Cve  key ("000" = none)   1 NomLoc_Nom  name   2 NomLoc_Url  GetString(2) URL;
+--         kept by frmEys_AltaLoc
+-- vwLoc   SELECT * FROM vwLoc in frmEys_ManParametros.Consultar_Locs (274): NomLoc's columns;
+--         frmEys_ConsultaLoc picks a location from it
 -- NomPrm  SELECT * ... WHERE NomPrm_Cve (NAME, "0001") in frmEys_MenuPrincipal.4 Leer_Parametros
 --         (296-351) and frmEys_ManParametros.Leer_Parametros (123-153); UPDATEs in ManParametros
 --         90, 253 and frmEys_MenuPrincipal.6 18 NAME VecEys, Loc, NomLoc, Url, MaxHrsTrab
 --   0 NomPrm_Cve   1-6 fill-in   7 NomPrm_VecEys GetString(7)   8 NomPrm_Loc GetString(8)
 --   9 NomPrm_NomLoc GetString(9)   10 NomPrm_Url GetString(10)   11-76 fill-in
 --   77 NomPrm_MaxHrsTrab  GetDecimal(77)
+--         Nothing in the program adds the row "0001" that both Leer_Parametros read and that
+--         frmEys_ManParametros and the menu UPDATE: it ships here, with 30 "0" flags in VecEys
+--         (the menu's default; ManParametros rewrites flags 1-4 in place with the Mid statement)
 -- NomFgr  SELECT * FROM NomFgr in frmEys_RegistroHuellaPdv.getfingersTable (775), rows read in
 --         VerificationControl_OnComplete (732-739): 0 NomFgr_Num employee number (CStr, padded
 --         to 5), 1-10 NomFgr_Dedo01..10 one template per finger (CType(..., Byte()), may be NULL)
@@ -57,7 +66,7 @@ CREATE TABLE NomEmp (
     NomEmp_Res13 varchar(50),
     NomEmp_Res14 varchar(50),
     NomEmp_Res15 varchar(50),
-    NomEmp_Res16 varchar(50),
+    NomEmp_Ciu char(3),
     NomEmp_Pue char(3),
     NomEmp_Dep char(3),
     NomEmp_Gpo char(3)
@@ -195,6 +204,9 @@ CREATE TABLE NomPrm (
     NomPrm_Res76 varchar(50),
     NomPrm_MaxHrsTrab decimal(8,2)
 )
+GO
+
+INSERT INTO NomPrm (NomPrm_Cve, NomPrm_VecEys, NomPrm_MaxHrsTrab) VALUES ('0001', '000000000000000000000000000000', 0)
 GO
 
 CREATE TABLE NomFgr (
