@@ -50,6 +50,7 @@ Partial Class frmEys_ConsultaLoc
         Me.grdLoc.ReadOnly = True
         Me.grdLoc.Size = New System.Drawing.Size(560, 240)
         Me.grdLoc.TabIndex = 0
+        Me.grdLoc.TabStop = False 'Mono falla al dar el foco a un DataGrid sin renglones
         Me.grdLoc.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.tsLoc})
         Me.ToolTip1.SetToolTip(Me.grdLoc, "Doble clic para asignar la localización")
         '

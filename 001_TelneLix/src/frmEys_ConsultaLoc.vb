@@ -41,7 +41,6 @@ Public Class frmEys_ConsultaLoc
             Me.Icon = claLogoSierra.clase_icon
         Catch exc As Exception
         End Try
-        grdLoc.Focus()
     End Sub
 
     Private Sub Consultar_Locs()

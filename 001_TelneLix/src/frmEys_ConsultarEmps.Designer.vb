@@ -68,6 +68,7 @@ Partial Class frmEys_ConsultarEmps
         Me.grdEmp.ReadOnly = True
         Me.grdEmp.Size = New System.Drawing.Size(904, 400)
         Me.grdEmp.TabIndex = 0
+        Me.grdEmp.TabStop = False 'Mono falla al dar el foco a un DataGrid sin renglones
         Me.grdEmp.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle1})
         '
         'DataGridTableStyle1

@@ -121,6 +121,9 @@ Public Class frmEys_ManCierreAnual
         Try
             cnnBDNue.ConnectionString = strcnnBDNue
             cnnBDNue.Open()
+            'Los registros del año en operación reemplazan los que el esquema ya trae (parámetros)
+            cmdDatos = New SqlCommand("DELETE FROM " & strTabla, cnnBDNue)
+            cmdDatos.ExecuteNonQuery()
             For Each dr As DataRow In datTab.Rows
                 cmdDatos = New SqlCommand(strDatos, cnnBDNue)
                 For intI = 0 To datTab.Columns.Count - 1

@@ -6,6 +6,8 @@ Partial Public Class frmEys_MenuPrincipal
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        'MainMenu1 no tiene opciones (el menú es MenuStrip1); Mono falla al cerrar en Load una forma con Menu
+        Me.Menu = Nothing
 
         'Objetos de la forma: diálogos, clases de apoyo y de licencia, conexiones y adaptadores
         frmMsgConecSql = New frmEys_MsgConectSql

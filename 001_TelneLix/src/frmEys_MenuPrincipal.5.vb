@@ -247,7 +247,7 @@ Partial Public Class frmEys_MenuPrincipal
             objStreamReader.Close()
 
         Catch ex As Exception
-            objStreamReader.Close()
+            objStreamReader?.Close()  'Sin ss.dat no se abrió el archivo
         End Try
     End Sub
 

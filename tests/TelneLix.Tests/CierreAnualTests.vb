@@ -27,7 +27,7 @@ Public Class CierreAnualTests
     Public Sub Opens_the_next_year_with_the_catalogs_and_no_entries()
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEmp (NomEmp_Cve, NomEmp_Nom, NomEmp_Pue) VALUES (@p0, @p1, @p2)", "00001", "Ana", "001")
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomPue VALUES (@p0, @p1)", "001", "Cajero")
-        SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomPrm (NomPrm_Cve, NomPrm_VecEys, NomPrm_MaxHrsTrab) VALUES (@p0, @p1, @p2)", "0001", "101", 9.5D)
+        SqlStandIn.Exec(modstrcnnBDNom, "UPDATE NomPrm SET NomPrm_VecEys = @p0, NomPrm_MaxHrsTrab = @p1", "101", 9.5D)
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomFgr (NomFgr_Num, NomFgr_Dedo01) VALUES (@p0, @p1)", 1, New Byte() {1, 2, 3})
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEys (NomEys_Num, NomEys_Fec) VALUES (@p0, @p1)", "00001", Today)
         mCieAnu = 0

@@ -1,0 +1,77 @@
+''' <summary>
+''' The main menu: the start stops at the licence gate; behind the gate (the menu constructed, Module1
+''' set as its Load would set it) every menu item opens its working form.
+''' </summary>
+<Collection("BD")>
+Public Class MenuTests
+
+    Public Sub New(ByVal fixture As SqlStandIn)
+        fixture.Reset()
+        mMet = 0
+        modVecEys = "000"
+        modClaveUsuario = "0001"
+        modNombreEmpresa = "Abarrotes del Norte"
+        modClaveLoc = ""
+        mdecMaxHrs = 12
+    End Sub
+
+    <Fact>
+    Public Sub The_start_stops_at_the_licence_gate()
+        Dim frm As New frmEys_MenuPrincipal
+        Dim vistas As New List(Of String)
+        Dim textos As List(Of String) = Dialogos(Sub() frm.Show(), DialogResult.OK,
+                                                 Sub(f)
+                                                     vistas.Add(f.GetType().Name)
+                                                     f.DialogResult = DialogResult.Cancel
+                                                 End Sub)
+        Assert.True(textos(0).StartsWith("No localizó el archivo ss.dat") OrElse textos(0).StartsWith("Este sistema ya está en ejecución"), textos(0))
+        Assert.Equal({"frmEys_CerrarSesion"}, vistas)
+        Assert.True(frm.IsDisposed)
+        Assert.False(modAccesoAutorizado)
+        Assert.Equal(0, SqlStandIn.Tabla(modstrCnnBDSEG, "SELECT * FROM SegSeguridad").Rows.Count)
+    End Sub
+
+    <Theory>
+    <InlineData("RegistrarToolStripMenuItem", "frmEys_RegistroHuella")>
+    <InlineData("AltaAutomáticoDePuntoDeVentaToolStripMenuItem", "frmEys_RegistroHuella")>
+    <InlineData("AltaManualToolStripMenuItem1", "frmEys_SalMan")>
+    <InlineData("AltaHuellaDigitalToolStripMenuItem", "frmEys_RegistroHuellaPdv")>
+    <InlineData("AltaHuellaDigitalToolStripMenuItem1", "frmEys_AltaHuellaDigital")>
+    <InlineData("ALtaEmpleadosToolStripMenuItem", "frmEys_AltaEmpleados")>
+    <InlineData("AltaContraseñaToolStripMenuItem", "frmEys_AltPsw")>
+    <InlineData("AltaReportePersonalizadToolStripMenuItem", "frmEys_AltaRepPer")>
+    <InlineData("AltaPuestosToolStripMenuItem", "frmEys_AltaPuestos")>
+    <InlineData("AltaGruposToolStripMenuItem", "frmEys_AltaGrupo")>
+    <InlineData("AltaCiudadesToolStripMenuItem", "frmEys_AltaCiudades")>
+    <InlineData("AltaDepartamentssToolStripMenuItem", "frmEys_AltaDeptos")>
+    <InlineData("RepEmpleadosToolStripMenuItem1", "frmEys_ConsultarEmps")>
+    <InlineData("RepReportesPersonalizadosToolStripMenuItem1", "frmEys_ImpRepPer")>
+    <InlineData("RepPuestosToolStripMenuItem1", "frmEys_ConsultarPuestos")>
+    <InlineData("RepDepartamentosToolStripMenuItem1", "frmEys_ConsultarDeptos")>
+    <InlineData("RepGruposToolStripMenuItem1", "frmEys_ConsultarGrupos")>
+    <InlineData("RepCiudadesToolStripMenuItem1", "frmEys_ConsultarCiudades")>
+    <InlineData("RepCardexToolStripMenuItem", "frmEys_ConsultarCdx")>
+    <InlineData("RepPorEmpleadoToolStripMenuItem", "frmEys_ConsultarCdx")>
+    <InlineData("RepPorFechaToolStripMenuItem", "frmEys_ConsultarCdx")>
+    <InlineData("RepExportarNominaToolStripMenuItem", "frmEys_ExportarNomina")>
+    <InlineData("ParámetrosToolStripMenuItem", "frmEys_ManParametros")>
+    <InlineData("ConsultarLocalizacionesToolStripMenuItem", "frmEys_ConsultaLoc")>
+    <InlineData("ConsultarSeguridadToolStripMenuItem", "frmEys_ConsultaSeguridad")>
+    <InlineData("BorrarSeguridadToolStripMenuItem", "frmEys_BorrarSeguridad")>
+    <InlineData("CierreAnualToolStripMenuItem", "frmEys_ManCierreAnual")>
+    <InlineData("BorrarAñosAnterioresToolStripMenuItem", "frmEys_BorrarAnosAnteriores")>
+    <InlineData("AcercaDeToolStripMenuItem", "frmEys_AcercaDe")>
+    Public Sub A_menu_item_opens_its_form(ByVal strOpcion As String, ByVal strForma As String)
+        Dim vistas As New List(Of String)
+        Using frm As New frmEys_MenuPrincipal
+            Dim mnu As ToolStripMenuItem = CType(frm.GetType().GetField("_" & strOpcion, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), ToolStripMenuItem)
+            Dialogos(Sub() mnu.PerformClick(), DialogResult.OK,
+                     Sub(f)
+                         vistas.Add(f.GetType().Name)
+                         f.DialogResult = DialogResult.Cancel
+                     End Sub)
+        End Using
+        Assert.Equal(strForma, vistas.First())
+    End Sub
+
+End Class
