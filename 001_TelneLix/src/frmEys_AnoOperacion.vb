@@ -5,16 +5,13 @@ Imports System.Data.SqlClient
 ''' the year in operation stays.
 ''' </summary>
 Public Class frmEys_AnoOperacion
-    Dim cnnMaster As New SqlConnection
-    Dim cmdDatos As New SqlCommand
-    Dim darDatos As SqlDataReader
     Dim strcnnMaster As String
     Dim strPrefijo As String
 
     Private Sub frmEys_AnoOperacion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         strcnnMaster = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=master;POOLING=FALSE"
         strPrefijo = "BDNom_" & modClaveLicencia & "_"
-        Consultar_Anos()
+        frmEys_BorrarAnosAnteriores.Consultar_Anos(lstAnos, strcnnMaster, strPrefijo)
         lstAnos.SelectedItem = modAno
         Me.CenterToScreen()
         Dim claLogoSierra As New claseLogoSierra
@@ -26,27 +23,6 @@ Public Class frmEys_AnoOperacion
         Try
             Me.Icon = claLogoSierra.clase_icon
         Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub Consultar_Anos()
-        'Bases de datos de nómina de la licencia
-        lstAnos.Items.Clear()
-        Try
-            cnnMaster.ConnectionString = strcnnMaster
-            cnnMaster.Open()
-            cmdDatos = New SqlCommand("SELECT name FROM sys.databases WHERE name LIKE @Nombre ORDER BY name", cnnMaster)
-            cmdDatos.Parameters.AddWithValue("@Nombre", strPrefijo & "%")
-            darDatos = cmdDatos.ExecuteReader
-            Do While darDatos.Read
-                lstAnos.Items.Add(Mid(darDatos.GetString(0), Len(strPrefijo) + 1))
-            Loop
-            darDatos.Close()
-        Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            cmdDatos.Dispose()
-            cnnMaster.Close()
         End Try
     End Sub
 

@@ -6,7 +6,6 @@ Imports System.Data.SqlClient
 Public Class frmEys_BorrarAnosAnteriores
     Dim cnnMaster As New SqlConnection
     Dim cmdDatos As New SqlCommand
-    Dim darDatos As SqlDataReader
     Dim strcnnMaster As String
     Dim strPrefijo As String
     Dim strAno As String
@@ -16,7 +15,7 @@ Public Class frmEys_BorrarAnosAnteriores
         strcnnMaster = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=master;POOLING=FALSE"
         strPrefijo = "BDNom_" & modClaveLicencia & "_"
         lblAno.Text = modAno
-        Consultar_Anos()
+        Consultar_Anos(lstAnos, strcnnMaster, strPrefijo)
         Dim claResizeForm As New claseResizeForm
         claResizeForm.ResizeForm(Me, mWidht, mHeight)
         Me.CenterToScreen()
@@ -32,17 +31,19 @@ Public Class frmEys_BorrarAnosAnteriores
         End Try
     End Sub
 
-    Private Sub Consultar_Anos()
-        'Bases de datos de nómina de la licencia
-        lstAnos.Items.Clear()
+    ''' <summary>
+    ''' Lists in lst the years of this licence's payroll databases (strPrefijo & year) on the server.
+    ''' </summary>
+    Friend Shared Sub Consultar_Anos(ByVal lst As ListBox, ByVal strcnnMaster As String, ByVal strPrefijo As String)
+        lst.Items.Clear()
+        Dim cnnMaster As New SqlConnection(strcnnMaster)
+        Dim cmdDatos As New SqlCommand("SELECT name FROM sys.databases WHERE name LIKE @Nombre ORDER BY name", cnnMaster)
         Try
-            cnnMaster.ConnectionString = strcnnMaster
             cnnMaster.Open()
-            cmdDatos = New SqlCommand("SELECT name FROM sys.databases WHERE name LIKE @Nombre ORDER BY name", cnnMaster)
             cmdDatos.Parameters.AddWithValue("@Nombre", strPrefijo & "%")
-            darDatos = cmdDatos.ExecuteReader
+            Dim darDatos As SqlDataReader = cmdDatos.ExecuteReader
             Do While darDatos.Read
-                lstAnos.Items.Add(Mid(darDatos.GetString(0), Len(strPrefijo) + 1))
+                lst.Items.Add(Mid(darDatos.GetString(0), Len(strPrefijo) + 1))
             Loop
             darDatos.Close()
         Catch exc As Exception
@@ -88,7 +89,7 @@ Public Class frmEys_BorrarAnosAnteriores
             cmdDatos.Dispose()
             cnnMaster.Close()
         End Try
-        Consultar_Anos()
+        Consultar_Anos(lstAnos, strcnnMaster, strPrefijo)
         Cursor.Current = Cursors.Default
     End Sub
 
