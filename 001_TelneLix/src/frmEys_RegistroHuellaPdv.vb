@@ -831,10 +831,9 @@ Public Class frmEys_RegistroHuellaPdv
                 Else
                     decHrsTra = decHor2 - decHor1
                 End If
+                decHrsTra = Math.Round(decHrsTra, 6)
                 decHtr = Int(decHrsTra)
-                ' Minutes are truncated rather than rounded. For example, 7.999 hours becomes
-                ' 07:59.
-                decMtr = Int((decHrsTra - Int(decHrsTra)) * 60)
+                decMtr = Math.Round((decHrsTra - Int(decHrsTra)) * 60)
                 strHtr = StrDup(2 - Len(decHtr.ToString), "0") & decHtr.ToString
                 strMtr = StrDup(2 - Len(decMtr.ToString), "0") & decMtr.ToString
                 strHrsTra = strHtr & strMtr

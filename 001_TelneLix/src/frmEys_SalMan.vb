@@ -665,8 +665,9 @@ Partial Public Class frmEys_SalMan
         Else
             decHrsTra = decHor2 - decHor1
         End If
+        decHrsTra = Math.Round(decHrsTra, 6)
         decHtr = Int(decHrsTra)
-        decMtr = Int((decHrsTra - Int(decHrsTra)) * 60)
+        decMtr = Math.Round((decHrsTra - Int(decHrsTra)) * 60)
         strHtr = (StrDup(2 - Len(decHtr.ToString), "0")) + (decHtr.ToString)
         strMtr = (StrDup(2 - Len(decMtr.ToString), "0")) + (decMtr.ToString)
         strHrsTra = strHtr & strMtr
@@ -938,8 +939,9 @@ Partial Public Class frmEys_SalMan
         Else
             decHrsTra = decHor2 - decHor1
         End If
+        decHrsTra = Math.Round(decHrsTra, 6)
         decHtr = Int(decHrsTra)
-        decMtr = Int((decHrsTra - Int(decHrsTra)) * 60)
+        decMtr = Math.Round((decHrsTra - Int(decHrsTra)) * 60)
         strHtr = (StrDup(2 - Len(decHtr.ToString), "0")) + (decHtr.ToString)
         strMtr = (StrDup(2 - Len(decMtr.ToString), "0")) + (decMtr.ToString)
         strHrsTra = strHtr & strMtr

@@ -23,8 +23,8 @@ Public Class RegistroPdvTests
         Return SqlStandIn.Tabla(modstrcnnBDNom, "SELECT * FROM NomEys")
     End Function
 
-    Private Sub Entrada_de_hace_dos_horas()
-        Dim datFen As DateTime = Now.AddHours(-2)
+    Private Sub Entrada_de_hace_ocho_horas_veinte()
+        Dim datFen As DateTime = Now.AddMinutes(-500)
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEys VALUES (@p0, '00007', '001', '0', @p1, @p1, @p1, @p2, 'XXXXX', 'XXXXX', 0, '001')",
                         datFen.DayOfYear, datFen, Format(datFen, "HHmm"))
     End Sub
@@ -42,20 +42,26 @@ Public Class RegistroPdvTests
             Assert.Equal("001", datEys.Rows(0)("NomEys_Loc"))
 
             SqlStandIn.Exec(modstrcnnBDNom, "DELETE FROM NomEys")
-            Entrada_de_hace_dos_horas()
+            ' The exit is now. Its minute is kept off a minute's end, and off 3n+1, where cutting
+            ' 8 + 20/60 down to whole minutes happened to give 20.
+            Do While Now.Minute Mod 3 = 1 OrElse Now.Second > 55
+                Threading.Thread.Sleep(1000)
+            Loop
+            Entrada_de_hace_ocho_horas_veinte()
             frm.NuevoToolStripButton.PerformClick()
             Clic(frm.VerificationControl)
         End Using
         Dim row As DataRow = Registros().Rows(0)
         Assert.NotEqual("XXXXX", row("NomEys_Hsa"))
-        Assert.Contains(CStr(row("NomEys_Htr")), {"0200", "0201"})
+        Assert.Equal("0820", row("NomEys_Htr"))
+        Assert.Equal(8.3333D, CDec(row("NomEys_HorExt")))
         Assert.Contains("Modificación: Salida 00007, Luis Mora Gil", SqlStandIn.Tabla(modstrCnnBDSEG, "SELECT SegSeguridad_Actividad FROM SegSeguridad").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>
     Public Sub An_unknown_finger_and_too_many_hours_are_refused()
         File.WriteAllBytes(strDedo, New Byte() {9, 9, 9})
-        Entrada_de_hace_dos_horas()
+        Entrada_de_hace_ocho_horas_veinte()
         mdecMaxHrs = 1
         Using frm As New frmEys_RegistroHuellaPdv
             frm.Show()
@@ -78,8 +84,8 @@ Public Class RegistroPdvTests
 
     <Fact>
     Public Sub Manual_exit_at_a_chosen_time_after_the_supervisor_authorises_it()
-        SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEys VALUES (@p0, '00007', '001', '0', @p1, @p1, @p1, '0800', 'XXXXX', 'XXXXX', 0, '001')",
-                        Today.DayOfYear, Today.AddHours(8))
+        SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEys VALUES (@p0, '00007', '001', '0', @p1, @p1, @p1, '0600', 'XXXXX', 'XXXXX', 0, '001')",
+                        Today.DayOfYear, Today.AddHours(6))
         Dim strHoras As String = ""
         Using frm As New frmEys_RegistroHuellaPdv
             frm.Show()
@@ -89,19 +95,20 @@ Public Class RegistroPdvTests
                          Dim frmSal As frmEys_SalMan = TryCast(f, frmEys_SalMan)
                          If frmSal Is Nothing Then Return
                          frmSal.txtEmp.Text = "00007"
-                         frmSal.nudHor.Value = 17
-                         frmSal.nudMin.Value = 30
+                         frmSal.nudHor.Value = 14
+                         frmSal.nudMin.Value = 20
                          strHoras = frmSal.lblHrs.Text
                          frmSal.btnGrabar.PerformClick()
                          frmSal.Close()
                      End Sub)
         End Using
         Assert.Equal("0005", mCveAut)
-        Assert.Equal("09:30", strHoras)
+        Assert.Equal("08:20", strHoras)
         Dim row As DataRow = Registros().Rows(0)
-        Assert.Equal("1730", row("NomEys_Hsa"))
-        Assert.Equal("0930", row("NomEys_Htr"))
-        Assert.Equal(Today.AddHours(17.5), CDate(row("NomEys_Fsa")))
+        Assert.Equal("1420", row("NomEys_Hsa"))
+        Assert.Equal("0820", row("NomEys_Htr"))
+        Assert.Equal(8.3333D, CDec(row("NomEys_HorExt")))
+        Assert.Equal(Today.AddHours(14).AddMinutes(20), CDate(row("NomEys_Fsa")))
     End Sub
 
     <Fact>
