@@ -1,5 +1,5 @@
 ''' <summary>
-''' End-of-program notice the menu shows after the year-end (mCieAnu = 1), once the menu is closed.
+''' End-of-program notice the menu shows after the year-end (mCieAnu = 1), before the menu closes.
 ''' </summary>
 Public Class frmEys_Fin
 

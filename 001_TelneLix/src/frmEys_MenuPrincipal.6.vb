@@ -269,15 +269,15 @@ Partial Public Class frmEys_MenuPrincipal
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim oMod As New frmEys_ManCierreAnual()
         ' Clear mCieAnu before the dialog. If it is 1 when the dialog closes, the program ends:
-        ' the menu is hidden and closed, then the end dialog is shown.
+        ' the menu is hidden, the end dialog is shown, then the menu is closed.
         mCieAnu = 0
         oMod.ShowDialog()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         If mCieAnu = 1 Then
             Me.Visible = False
-            Close()
             'Fin de la ejecución del programa
             frmfin.ShowDialog()
+            Close()
         End If
     End Sub
 

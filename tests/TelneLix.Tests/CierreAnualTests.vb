@@ -30,14 +30,19 @@ Public Class CierreAnualTests
         SqlStandIn.Exec(modstrcnnBDNom, "UPDATE NomPrm SET NomPrm_VecEys = @p0, NomPrm_MaxHrsTrab = @p1", "101", 9.5D)
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomFgr (NomFgr_Num, NomFgr_Dedo01) VALUES (@p0, @p1)", 1, New Byte() {1, 2, 3})
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEys (NomEys_Num, NomEys_Fec) VALUES (@p0, @p1)", "00001", Today)
-        mCieAnu = 0
         Dim textos As List(Of String)
-        Using frm As New frmEys_ManCierreAnual
-            frm.Show()
-            textos = Dialogos(Sub() frm.btnProcesar.PerformClick(), DialogResult.Yes)
+        Dim vistas As New List(Of String)
+        Using frm As New frmEys_MenuPrincipal
+            Assert.NotEqual(IntPtr.Zero, frm.Handle) ' Its handle, not its Load (the licence gate): Close closes it as in use.
+            textos = Dialogos(Sub() frm.CierreAnualToolStripMenuItem.PerformClick(), DialogResult.Yes,
+                              Sub(f)
+                                  vistas.Add(f.GetType().Name)
+                                  If TypeOf f Is frmEys_ManCierreAnual Then CType(f, frmEys_ManCierreAnual).btnProcesar.PerformClick() Else f.Close()
+                              End Sub)
         End Using
         Assert.Equal("Cierre anual terminado." & Chr(13) & "Año en operación: " & strAnoNue, textos.Last())
         Assert.Equal(1, mCieAnu)
+        Assert.Equal({"frmEys_ManCierreAnual", "frmEys_Fin", "frmEys_CerrarSesion"}, vistas)
         Dim strNue As String = SqlStandIn.Cadena(strPrefijo & strAnoNue)
         Assert.Equal("Ana", SqlStandIn.Tabla(strNue, "SELECT NomEmp_Nom FROM NomEmp WHERE NomEmp_Cve = '00001'").Rows(0)(0))
         Assert.Equal("Cajero", SqlStandIn.Tabla(strNue, "SELECT NomPue_Des FROM NomPue").Rows(0)(0))
