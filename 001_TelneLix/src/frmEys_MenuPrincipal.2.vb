@@ -47,6 +47,8 @@ Partial Public Class frmEys_MenuPrincipal
         cmdVersion = New SqlClient.SqlCommand
         cmdLic = New SqlClient.SqlCommand
         cmdDatos = New SqlClient.SqlCommand
+        'Carpeta de utilerías bajo strPF (Calc.exe, ss.dat, notepad.exe), como strUtiSie de frmEys_ManParametros
+        strDirUti = "\Utilerias SIERRA\"
     End Sub
 
 End Class

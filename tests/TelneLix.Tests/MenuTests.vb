@@ -74,4 +74,25 @@ Public Class MenuTests
         Assert.Equal(strForma, vistas.First())
     End Sub
 
+    <Fact>
+    Public Sub Calculadora_starts_the_calculator_of_the_utilities_folder()
+        Dim antes As Integer() = Diagnostics.Process.GetProcesses().Select(Function(p) p.Id).ToArray()
+        Dim textos As List(Of String)
+        Using frm As New frmEys_MenuPrincipal
+            ' strPF as Load sets it from programfiles: the output folder, where the build puts Utilerias SIERRA/Calc.exe.
+            frm.GetType().GetField("strPF", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c))
+            textos = Dialogos(Sub() frm.CalculadoraToolStripMenuItem.PerformClick())
+        End Using
+        Assert.Empty(textos)
+        Dim proCalc As Diagnostics.Process = Nothing
+        For i As Integer = 1 To 50
+            ' Mono names its own child by the path it runs (/usr/bin/xcalc), any other process by its name.
+            proCalc = Diagnostics.Process.GetProcesses().FirstOrDefault(Function(p) Not antes.Contains(p.Id) AndAlso p.ProcessName.EndsWith("xcalc"))
+            If proCalc IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.NotNull(proCalc)
+        proCalc.Kill()
+    End Sub
+
 End Class
