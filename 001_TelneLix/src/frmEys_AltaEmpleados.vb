@@ -252,7 +252,6 @@ Public Class frmEys_AltaEmpleados
     End Sub
 
     Private Sub ActivarInactivar_campos(ByVal bolValor As Boolean)
-        txtEmp.Enabled = bolValor
         txtNom.Enabled = bolValor
         txtPat.Enabled = bolValor
         txtMat.Enabled = bolValor

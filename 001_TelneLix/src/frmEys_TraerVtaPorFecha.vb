@@ -1,8 +1,8 @@
 Imports System.Net
 
 ''' <summary>
-''' Brings the file that the assigned location publishes for a chosen date from its URL
-''' (modPathUrl) and remote folder (modPathVenta2) into the local folder modPathVenta, and says
+''' Brings the file that the location shown in Parámetros publishes for a chosen date from its URL
+''' (modUrl) and remote folder (modPathVenta2) into the local folder modPathVenta, and says
 ''' what it brought or why not. The program names no such file: the file of a date is taken to be
 ''' yyyyMMdd.zip (e.g. 20240115.zip).
 ''' </summary>
@@ -22,7 +22,7 @@ Public Class frmEys_TraerVtaPorFecha
 
     Private Sub frmEys_TraerVtaPorFecha_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         dtpFecha.Value = Today
-        lblOrigen.Text = modPathUrl & modPathVenta2
+        lblOrigen.Text = modUrl & modPathVenta2
 
         Dim claResizeForm As claseResizeForm = New claseResizeForm
         claResizeForm.ResizeForm(Me, mWidht, mHeight)
@@ -49,11 +49,11 @@ Public Class frmEys_TraerVtaPorFecha
 
     Private Sub Proceso_traer()
         strArchivo = Format(dtpFecha.Value, "yyyyMMdd") & ".zip"
-        If Trim(modPathUrl) = "" Then
+        If Trim(modUrl) = "" Then
             MessageBox.Show("La localización no tiene URL.", "Proceso cancelado...", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
-        strUrl = modPathUrl.Trim.TrimEnd("/"c) & modPathVenta2 & "/" & strArchivo
+        strUrl = modUrl.Trim.TrimEnd("/"c) & modPathVenta2 & "/" & strArchivo
         strDestino = IO.Path.Combine(modPathVenta, strArchivo)
         Try
             IO.Directory.CreateDirectory(modPathVenta)

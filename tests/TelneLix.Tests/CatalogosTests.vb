@@ -86,6 +86,14 @@ Public Class CatalogosTests
             Assert.Equal("8.00", frm.txtMaxHrsTrab.Text)
             Dialogos(Sub() frm.btnLoc.PerformClick(), , Sub(f) CType(f, frmEys_ConsultaLoc).btnAceptar.PerformClick())
             Assert.Equal("SUCURSAL", frm.lblNombreLoc.Text)
+            modPathUrl = "http://anterior"
+            modPathVenta2 = "/BDrive/ZBack"
+            Dim strOrigen As String = ""
+            Dialogos(Sub() frm.TransfToolStripButton.PerformClick(), , Sub(f)
+                                                                          strOrigen = CType(f, frmEys_TraerVtaPorFecha).lblOrigen.Text
+                                                                          f.Close()
+                                                                      End Sub)
+            Assert.Equal("http://sucursal/BDrive/ZBack", strOrigen)
             frm.chkNomEmp.Checked = True
             frm.txtMaxHrsTrab.Text = "10"
             frm.GuardarToolStripButton.PerformClick()
@@ -119,7 +127,7 @@ Public Class CatalogosTests
                                    End Try
                                End Sub) With {.IsBackground = True}
         hilo.Start()
-        modPathUrl = strUrl
+        modUrl = strUrl
         modPathVenta2 = "/BDrive/ZBack"
         modPathVenta = Path.Combine(Path.GetTempPath(), "telnelix-vta-" & Guid.NewGuid().ToString("N"))
         Try

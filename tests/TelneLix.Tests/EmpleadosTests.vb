@@ -73,6 +73,7 @@ Public Class EmpleadosTests
             frm.Show()
             frm.txtEmp.Text = "00001"
             Assert.Equal("Ana Ruiz MATUTINO", frm.txtNom.Text & " " & frm.txtPat.Text & " " & frm.lblGpo.Text)
+            Assert.False(frm.txtEmp.Enabled)
             frm.txtNom.Text = "Eva"
             frm.GuardarToolStripButton.PerformClick()
             Assert.Equal("Eva", SqlStandIn.Tabla(modstrcnnBDNom, "SELECT NomEmp_Nom FROM NomEmp").Rows(0)(0))

@@ -1,14 +1,18 @@
 ''' <summary>
-''' The program's shared pieces that run without the database: window size and logos.
+''' The program's shared pieces that run without the database: window scale and logos.
 ''' </summary>
 Public Class SharedPiecesTests
 
     <Fact>
-    Public Sub ResizeForm_gives_the_form_the_program_size()
-        Using frm As New Form
+    Public Sub ResizeForm_scales_the_form_from_the_screen_it_was_designed_for()
+        Dim rctArea As Rectangle = Screen.PrimaryScreen.WorkingArea
+        Using frm As New Form With {.ClientSize = New Size(300, 150)}
+            Dim btn As New Button With {.Bounds = New Rectangle(10, 20, 80, 30)}
+            frm.Controls.Add(btn)
             Dim claResize As New claseResizeForm
-            claResize.ResizeForm(frm, mWidht, mHeight)
-            Assert.Equal(New Size(mWidht, mHeight), frm.Size)
+            claResize.ResizeForm(frm, rctArea.Width \ 2, rctArea.Height \ 2)
+            Assert.Equal(New Size(600, 300), frm.ClientSize)
+            Assert.Equal(New Rectangle(20, 40, 160, 60), btn.Bounds)
         End Using
     End Sub
 
