@@ -85,7 +85,7 @@ Public Class RegistroPdvTests
     <Fact>
     Public Sub Manual_exit_at_a_chosen_time_after_the_supervisor_authorises_it()
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEys VALUES (@p0, '00007', '001', '0', @p1, @p1, @p1, '0600', 'XXXXX', 'XXXXX', 0, '001')",
-                        Today.DayOfYear, Today.AddHours(6))
+                        Today.AddDays(-1).DayOfYear, Today.AddDays(-1).AddHours(6))
         Dim strHoras As String = ""
         Using frm As New frmEys_RegistroHuellaPdv
             frm.Show()
@@ -97,6 +97,8 @@ Public Class RegistroPdvTests
                          frmSal.txtEmp.Text = "00007"
                          frmSal.nudHor.Value = 14
                          frmSal.nudMin.Value = 20
+                         ' The date after the time: yesterday at the hour of the run can lie before the 06:00 entry.
+                         frmSal.dtpFec.Value = Today.AddDays(-1)
                          strHoras = frmSal.lblHrs.Text
                          frmSal.btnGrabar.PerformClick()
                          frmSal.Close()
@@ -108,7 +110,7 @@ Public Class RegistroPdvTests
         Assert.Equal("1420", row("NomEys_Hsa"))
         Assert.Equal("0820", row("NomEys_Htr"))
         Assert.Equal(8.3333D, CDec(row("NomEys_HorExt")))
-        Assert.Equal(Today.AddHours(14).AddMinutes(20), CDate(row("NomEys_Fsa")))
+        Assert.Equal(Today.AddDays(-1).AddHours(14).AddMinutes(20), CDate(row("NomEys_Fsa")))
     End Sub
 
     <Fact>

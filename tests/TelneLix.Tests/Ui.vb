@@ -29,12 +29,14 @@ Public Module Ui
     ''' <summary>
     ''' Runs accion; each message box that opens meanwhile is answered with respuesta and its text
     ''' returned; any other modal form is handed to modal, after the tick, so that the message boxes it
-    ''' opens are answered too.
+    ''' opens are answered too. When modal throws, its form is closed and the exception rethrown once
+    ''' accion returns.
     ''' </summary>
     Public Function Dialogos(ByVal accion As Action, Optional ByVal respuesta As DialogResult = DialogResult.OK,
                              Optional ByVal modal As Action(Of Form) = Nothing) As List(Of String)
         Dim textos As New List(Of String)
         Dim vistos As New HashSet(Of Form)
+        Dim fallo As Exception = Nothing
         Dim tmr As New Timer With {.Interval = 100}
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -45,7 +47,14 @@ Public Module Ui
                                          textos.Add(CStr(fld.GetValue(frm)))
                                          frm.DialogResult = respuesta
                                      ElseIf modal IsNot Nothing Then
-                                         frm.BeginInvoke(modal, frm)
+                                         frm.BeginInvoke(New Action(Sub()
+                                                                        Try
+                                                                            modal(frm)
+                                                                        Catch ex As Exception
+                                                                            fallo = ex
+                                                                            frm.Close()
+                                                                        End Try
+                                                                    End Sub))
                                      End If
                                  Next
                              End Sub
@@ -56,6 +65,7 @@ Public Module Ui
             tmr.Stop()
             tmr.Dispose()
         End Try
+        If fallo IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fallo).Throw()
         Return textos
     End Function
 
