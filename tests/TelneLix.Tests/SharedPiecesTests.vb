@@ -14,6 +14,13 @@ Public Class SharedPiecesTests
             Assert.Equal(New Size(600, 300), frm.ClientSize)
             Assert.Equal(New Rectangle(20, 40, 160, 60), btn.Bounds)
         End Using
+        ' A form at three quarters of the working area would double past it: it stops within it.
+        Using frm As New Form With {.Size = New Size(rctArea.Width * 3 \ 4, rctArea.Height * 3 \ 4)}
+            Dim claResize As New claseResizeForm
+            claResize.ResizeForm(frm, rctArea.Width \ 2, rctArea.Height \ 2)
+            Assert.InRange(frm.Width, rctArea.Width * 9 \ 10, rctArea.Width)
+            Assert.InRange(frm.Height, rctArea.Height * 9 \ 10, rctArea.Height)
+        End Using
     End Sub
 
     <Fact>
