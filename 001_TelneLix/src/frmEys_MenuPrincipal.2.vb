@@ -49,6 +49,8 @@ Partial Public Class frmEys_MenuPrincipal
         cmdDatos = New SqlClient.SqlCommand
         'Carpeta de utilerías bajo strPF (Calc.exe, ss.dat, notepad.exe), como strUtiSie de frmEys_ManParametros
         strDirUti = "\Utilerias SIERRA\"
+        'Carpeta del sistema bajo strPF (Entradas y Salidas: SieAtw.exe, SNC_Export.exe, POSB_CSV), como strPath de la versión en Load
+        strDirSie = "\Sistemas SIERRA"
     End Sub
 
 End Class

@@ -95,4 +95,29 @@ Public Class MenuTests
         proCalc.Kill()
     End Sub
 
+    <Fact>
+    Public Sub Load_copies_the_installed_utilities_and_reads_the_program_version()
+        Dim strUnidad As String = Mid(CurDir(), 1, 2)
+        Dim archivos As String() = {strUnidad & "\TrfNom\SNC_Export.exe", strUnidad & "\TrfNom\POSB_CSV", strUnidad & "\TrfCnr\Transf\notepad.exe", strUnidad & "\TrfCnr\Transf\wget.exe"}
+        For Each strArchivo As String In archivos.Where(Function(a) File.Exists(a))
+            File.Delete(strArchivo)
+        Next
+        ' strPF as Load sets it from programfiles: the output folder, which holds the install layout.
+        Dim strPF As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+        Dim textos As List(Of String)
+        Using frm As New frmEys_MenuPrincipal
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            frm.GetType().GetField("strPF", flags).SetValue(frm, strPF)
+            textos = Dialogos(Sub()
+                                  frm.GetType().GetMethod("Validar_CarpetaNom", flags).Invoke(frm, Nothing)
+                                  frm.GetType().GetMethod("Validar_CarpetaTrf", flags).Invoke(frm, Nothing)
+                              End Sub)
+            Assert.False(frm.IsDisposed)
+        End Using
+        Assert.Empty(textos)
+        Assert.All(archivos, Sub(a) Assert.True(File.Exists(a), a))
+        Assert.Equal(FileVersionInfo.GetVersionInfo(GetType(frmEys_MenuPrincipal).Assembly.Location).FileVersion,
+                     FileVersionInfo.GetVersionInfo(strPF & "\Sistemas SIERRA\Entradas y Salidas\TelneLix.Exe").FileVersion)
+    End Sub
+
 End Class
