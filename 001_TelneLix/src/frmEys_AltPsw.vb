@@ -311,10 +311,10 @@ Public Class frmEys_AltPsw
     End Sub
 
     Private Sub Existe_Emp()
-        cnnBDNomEmp.ConnectionString = modstrcnnBDNom
-        cnnBDNomEmp.Open()
         Try
             bolExisteEmp = False
+            cnnBDNomEmp.ConnectionString = modstrcnnBDNom
+            cnnBDNomEmp.Open()
             strEmp = "SELECT * " & _
                      "FROM NomEmp " & _
                      "WHERE NomEmp_Cve = @Cve"
@@ -341,7 +341,7 @@ Public Class frmEys_AltPsw
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            darEmp?.Close()
             cnnBDNomEmp.Close()
             cnnBDNomEmp.Dispose()
         End Try
@@ -670,7 +670,7 @@ Public Class frmEys_AltPsw
             cmdDatos.Parameters.AddWithValue("@Cve", PreparaStr(txtEmp.Text.Trim))
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDNom.Close()

@@ -242,11 +242,10 @@ Public Class frmEys_AltaHuellaDigital
 #Region " Rutinas y funciones "
     Private Sub Existe_Emp()
         '//verifica si existe el registro de empleado
-        cnnBDNomEmp.ConnectionString = modstrcnnBDNom
-        cnnBDNomEmp.Open()
-
         Try
             bolExisteEmp = False
+            cnnBDNomEmp.ConnectionString = modstrcnnBDNom
+            cnnBDNomEmp.Open()
             strEmp = "SELECT * " & _
                 "FROM NomEmp " & _
                 "WHERE NomEmp_Cve = " & PreparaStr(txtEmp.Text.Trim)
@@ -274,7 +273,7 @@ Public Class frmEys_AltaHuellaDigital
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            darEmp?.Close()
             cnnBDNomEmp.Close()
             cnnBDNomEmp.Dispose()
         End Try
@@ -592,7 +591,7 @@ Public Class frmEys_AltaHuellaDigital
             cmdDatos.ExecuteNonQuery()
 
         Catch ex As System.Exception
-            System.Windows.Forms.MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDNom.Close()

@@ -125,7 +125,7 @@ Public Class frmEys_Autorizar
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
-            darTemp.Close()
+            darTemp?.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
         End Try

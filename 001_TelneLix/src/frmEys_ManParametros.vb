@@ -48,6 +48,7 @@ Public Class frmEys_ManParametros
     Dim proProc As New Process
     Dim decMaxHrsTrab As Decimal
     Dim claLic As New claseLicenciamiento
+    Dim bolError As Boolean 'Falló la última actualización
     Private Sub frmEys_ManParametros_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' On a 64-bit OS, a 32-bit process sees processor_architecture as x86, so only a 64-bit
         ' process takes the programfiles(x86) branch.
@@ -203,19 +204,22 @@ Public Class frmEys_ManParametros
             cnnBDNom.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDNom)
             cmdDatos.ExecuteNonQuery()
+            bolError = False
         Catch ex As Exception
+            bolError = True
             MessageBox.Show("Error al actualizar datos:" & _
                             CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' Errors are shown here and not rethrown, so callers go on as if the update worked.
+            ' Errors are shown here and not rethrown; bolError tells Guardar that the update failed.
             cmdDatos.Dispose()
             cnnBDNom.Close()
         End Try
     End Sub 'Actualiza datos
     Private Sub Grabar_parametros()
+        ' The Mid statement replaces characters in place and never lengthens the string, so a
+        ' vector shorter than the four flags (or none, from a NULL column) is padded with "0".
+        If Len(modVecEys) < 4 Then modVecEys = Mid(modVecEys & "0000", 1, 4)
         If chkNomEmp.Checked Then 'exhibe empleados: ApPaterno, ApMaterno Nombre
-            ' The Mid statement replaces characters in place and never lengthens the string. A
-            ' position past its end is not written.
             Mid(modVecEys, 1, 1) = "1"
         Else
             Mid(modVecEys, 1, 1) = "0"
@@ -260,7 +264,7 @@ Public Class frmEys_ManParametros
             dapNom.UpdateCommand = New SqlCommand(strPrm, cnnBDNom)
             strDatos = strPrm
             Actualiza_datos()
-            Beep()
+            If Not bolError Then Beep()
         Catch ex As Exception 'Tratamiento de errores
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -308,6 +312,7 @@ Public Class frmEys_ManParametros
     Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripButton.Click
         Try
             Grabar_parametros()
+            If bolError Then Exit Sub
             ' The log shows both values when the maximum changes, for example "De:8.00  a:10.00".
             ' Otherwise it logs a plain "Parámetros" entry.
             If mdecMaxHrs <> decMaxHrsTrab Then
@@ -320,11 +325,11 @@ Public Class frmEys_ManParametros
                 strActividad = "Modificación: Parámetros"
                 Registra_seguridad()
             End If
-            ' Reached only if nothing above throws. Any exception is swallowed and the form stays
-            ' open.
+            ' Reached only if the update worked and nothing above throws. An exception is shown and
+            ' the form stays open.
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub 'Guardar datos
     Private Sub BorrarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorrarToolStripButton.Click

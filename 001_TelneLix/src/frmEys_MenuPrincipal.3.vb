@@ -589,8 +589,8 @@ Partial Public Class frmEys_MenuPrincipal
 
         ' SieAtw.exe gets "-S" plus "-E", "-I" or "-D" depending on the menu entry. WaitForExit
         ' keeps the menu blocked until the tool ends.
-        ChDir(strDirAtw)
         Try
+            ChDir(strDirAtw)
             proProc = New Diagnostics.Process
             proProc.StartInfo.FileName = strPathAtw
             proProc.StartInfo.Arguments = " " & "-S -E"
@@ -607,8 +607,8 @@ Partial Public Class frmEys_MenuPrincipal
 
     Private Sub mnuEysAtw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ChDir(strDirAtw)
         Try
+            ChDir(strDirAtw)
             proProc = New Diagnostics.Process
             proProc.StartInfo.FileName = strPathAtw
             proProc.StartInfo.Arguments = " " & "-S -I"
@@ -625,8 +625,8 @@ Partial Public Class frmEys_MenuPrincipal
 
     Private Sub mnuBasDat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ChDir(strDirAtw)
         Try
+            ChDir(strDirAtw)
             proProc = New Diagnostics.Process
             proProc.StartInfo.FileName = strPathAtw
             proProc.StartInfo.Arguments = " " & "-S -D"

@@ -487,8 +487,11 @@ Partial Public Class frmEys_MenuPrincipal
         ' Draw the result onto the output bitmap.
         ReDim Preserve corners(2)
         gr_result.DrawImage(img, corners)
+        gr_result.Dispose()
+        img.Dispose()
 
-        ' Display the result.
+        ' Display the result, releasing the image it replaces.
+        If PicLogo.Image IsNot Nothing Then PicLogo.Image.Dispose()
         PicLogo.Image = result
 
 
@@ -653,7 +656,7 @@ Partial Public Class frmEys_MenuPrincipal
             ' sp_password takes the old password, the new password and the login, in that order.
             strParametros = "EXEC sp_password @PswAnterior, @PswNuevo, @Usuario"
 
-            cmdParametros = New SqlClient.SqlCommand(strParametros, cnnBDSEG)
+            cmdParametros = New SqlClient.SqlCommand(strParametros, cnnBDOpe)
             cmdParametros.Parameters.AddWithValue("@PswAnterior", modPswSql)
             cmdParametros.Parameters.AddWithValue("@PswNuevo", modPswSqlNew)
             cmdParametros.Parameters.AddWithValue("@Usuario", modSa)
@@ -662,6 +665,7 @@ Partial Public Class frmEys_MenuPrincipal
             cmdParametros.ExecuteNonQuery()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
 
             dapParametros.Dispose()

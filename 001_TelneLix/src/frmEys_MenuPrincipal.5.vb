@@ -324,9 +324,11 @@ Partial Public Class frmEys_MenuPrincipal
     End Sub
 
     Private Sub PicLogo_Click(sender As System.Object, e As System.EventArgs) Handles PicLogo.Click
-        Dim Clave As String = InputBox("Para uso exclusivo de Vortana...", "Clave de acceso...")
-        Select Case Clave
-            Case (Now.Year + Now.Month + Now.Day + 1991).ToString
+        ' A supervisor authorised for entries and exits (frmEys_Autorizar leaves mAut at 1) runs the delete.
+        Dim frmAut As New frmEys_Autorizar
+        frmAut.ShowDialog()
+        Select Case mAut
+            Case 1
             Case Else
                 Beep()
                 MessageBox.Show("Contraseña inválida", "No autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)

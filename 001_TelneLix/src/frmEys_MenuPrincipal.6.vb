@@ -312,7 +312,7 @@ Partial Public Class frmEys_MenuPrincipal
             dapNom.Fill(dasNom, "tabEys")
             datNom = dasNom.Tables("tabEys")
             ' char(3) matches the three-character location keys such as "000". An error from ALTER
-            ' is ignored.
+            ' is shown and the view is left as it is, since it cannot be rebuilt without the column.
             If Not datNom.Columns.Contains("NomEys_Loc") Then
                 Try
                     strNom = "ALTER TABLE NomEys ADD NomEys_Loc char(3) "
@@ -321,6 +321,8 @@ Partial Public Class frmEys_MenuPrincipal
                     cmdNom.ExecuteNonQuery()
                     Modifica_vwEys()
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End Try
             End If
         Catch ex As Exception
@@ -332,7 +334,7 @@ Partial Public Class frmEys_MenuPrincipal
             cnnBDNom.Close()
             cnnBDNom.Dispose()
         End Try
-        ' Runs on every call, whether or not the column already existed or the check above failed.
+        ' Runs on every call, whether or not the column already existed or the read above failed.
         Modifica_vwEys()
     End Sub
     ''' <summary>
@@ -340,14 +342,15 @@ Partial Public Class frmEys_MenuPrincipal
     ''' backfill comes last.
     ''' </summary>
     Private Sub Modifica_vwEys()
-        ' Each statement runs on its own connection. A failure only sets bolError, so a DROP that
-        ' fails because there is no view does not stop the CREATE.
+        ' Each statement runs on its own connection. A failure sets bolError, so a DROP that fails
+        ' because there is no view does not stop the CREATE; a CREATE that fails is shown.
         strVersion = "DROP VIEW vwEys"
         Actualiza_BDNom()
         ' The LEFT OUTER JOIN keeps entries whose position has no NomPue row; their aDpu is null.
         ' aNom, aHor, aMin and aHrs are constants, not taken from NomEys.
         strVersion = "CREATE VIEW vwEys AS SELECT NomEys_Dia AS aDia, NomEys_Num AS aNum, '.' AS aNom, NomEys_Pue AS aPue, NomPue_Des AS aDpu, NomEys_Tip AS aTip, NomEys_Fec AS aFec, NomEys_Fen AS aFen, NomEys_Fsa AS aFsa, NomEys_Hen AS aHen, NomEys_Hsa AS aHsa, NomEys_Htr AS aHtr, 0 AS aHor, 0 AS aMin, 0.0000 AS aHrs, NomEys_HorExt AS aHorExt, NomEys_Loc AS aLoc FROM    NomEys LEFT OUTER JOIN NomPue ON NomEys.NomEys_Pue = NomPue.NomPue_Cve"
         Actualiza_BDNom()
+        If bolError Then MessageBox.Show("No se pudo crear la vista vwEys.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         ' Rows recorded before the column existed get "000", the key the menu treats as no
         ' location.
         strVersion = "UPDATE NomEys SET NomEys_Loc = '000' WHERE NomEys_Loc IS NULL"
@@ -356,8 +359,8 @@ Partial Public Class frmEys_MenuPrincipal
     End Sub
 
     ''' <summary>
-    ''' Runs the statement held in strVersion. bolError describes only the last statement run, and
-    ''' Modifica_vwEys does not read it.
+    ''' Runs the statement held in strVersion. bolError describes only the last statement run;
+    ''' Modifica_vwEys reads it after the CREATE.
     ''' </summary>
     Private Sub Actualiza_BDNom()
         Try

@@ -422,11 +422,10 @@ Public Class frmEys_RegistroHuella
     '   Es_salida
     Private Sub Existe_Emp()
 
-        cnnBDNomEmp.ConnectionString = modstrcnnBDNom
-        cnnBDNomEmp.Open()
-
         Try
             bolExisteEmp = False
+            cnnBDNomEmp.ConnectionString = modstrcnnBDNom
+            cnnBDNomEmp.Open()
 
             strEmp = "SELECT * FROM NomEmp WHERE NomEmp_Cve = " & PreparaStr(txtEmp.Text.Trim)
             cmdEmp = New SqlClient.SqlCommand(strEmp, cnnBDNomEmp)
@@ -450,7 +449,7 @@ Public Class frmEys_RegistroHuella
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            darEmp?.Close()
             cnnBDNomEmp.Close()
             cnnBDNomEmp.Dispose()
         End Try
@@ -838,7 +837,7 @@ Public Class frmEys_RegistroHuella
             cmdDatos = New SqlClient.SqlCommand(strDatos, cnnBDNom)
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
-            MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDNom.Close()
@@ -1001,9 +1000,9 @@ Public Class frmEys_RegistroHuella
             strNumero = rstUsuario.NombreUsuario
             txtEmp.Text = strNumero
             txtPsw1.Text = strPsw
-            Inicia_proceso()
+            If bolExisteEmp Then Inicia_proceso()
         Catch ex As Exception
-
+            btnRegHuella.Enabled = True
         End Try
 
     End Sub

@@ -267,10 +267,10 @@ Public Class frmEys_RegistroHuellaPdv
 
     Private Sub Existe_Emp()
         ' Checks only whether the typed number exists. It keeps the value of column 2 in strPsw.
-        cnnBDNomEmp.ConnectionString = Module1.modstrcnnBDNom
-        cnnBDNomEmp.Open()
         Try
             bolExisteEmp = False
+            cnnBDNomEmp.ConnectionString = Module1.modstrcnnBDNom
+            cnnBDNomEmp.Open()
             strEmp = "SELECT * FROM NomEmp WHERE NomEmp_Cve = " & PreparaStr(txtEmp.Text.Trim)
             cmdEmp = New SqlCommand(strEmp, cnnBDNomEmp)
             dapEmp.SelectCommand = New SqlCommand(strEmp, cnnBDNomEmp)
@@ -288,7 +288,7 @@ Public Class frmEys_RegistroHuellaPdv
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            darEmp?.Close()
             cnnBDNomEmp.Close()
             cnnBDNomEmp.Dispose()
         End Try
@@ -606,7 +606,7 @@ Public Class frmEys_RegistroHuellaPdv
             cmdDatos = New SqlCommand(strDatos, cnnBDNom)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDNom.Close()
@@ -762,7 +762,9 @@ Public Class frmEys_RegistroHuellaPdv
         If bolHuella Then
             strCve = Module1.mEmp
             ' Writing the number into txtEmp fires TextChanged, which performs the lookup and the
-            ' save. A failed read leaves the box untouched.
+            ' save. The box is emptied first, so the number still in it from the last punch fires
+            ' it too. A failed read leaves the box untouched.
+            txtEmp.Text = ""
             txtEmp.Text = Module1.mEmp
         End If
     End Sub
@@ -777,6 +779,7 @@ Public Class frmEys_RegistroHuellaPdv
             Dim dapHuellas As New SqlDataAdapter(cmdHuellas)
             dapHuellas.Fill(dtFingers)
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         Finally
             cnnHuellas.Close()
         End Try

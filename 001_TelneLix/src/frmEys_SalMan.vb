@@ -324,11 +324,10 @@ Partial Public Class frmEys_SalMan
 
     Private Sub Existe_Emp()
         'Subrutina en la que se indica si existe el número de empleado en la tabla del sistema de nóminas
-        cnnBDNomEmp.ConnectionString = modstrcnnBDNom
-        cnnBDNomEmp.Open()
-
         Try
             bolExisteEmp = False
+            cnnBDNomEmp.ConnectionString = modstrcnnBDNom
+            cnnBDNomEmp.Open()
 
             ' An empty number makes PreparaStr return NULL, and "= NULL" matches no row, so
             ' bolExisteEmp stays False.
@@ -353,7 +352,7 @@ Partial Public Class frmEys_SalMan
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            darEmp?.Close()
             cnnBDNomEmp.Close()
             cnnBDNomEmp.Dispose()
         End Try
@@ -706,8 +705,8 @@ Partial Public Class frmEys_SalMan
             strEys = "UPDATE NomEys SET NomEys_Hsa = " & PreparaStr(strHrs) & " ,NomEys_Fec = " & PreparaStr(strFecG) & " ,NomEys_Fsa = " & PreparaStr(strFsaG) & " ,NomEys_Htr = " & PreparaStr(strHrsTra) & " ,NomEys_HorExt = " & PreparaStr(decHorExt) & " WHERE (NomEys_Num = " & PreparaStr(txtEmp.Text.Trim) & ") AND (NomEys_Hsa = " & PreparaStr("XXXXX") & ")"
             dapEys.UpdateCommand = New SqlCommand(strEys, cnnBDNom)
             strDatos = strEys
-            ' Actualiza_datos shows and swallows its own errors, so the log entry and the reset
-            ' below still run when the update fails.
+            ' Actualiza_datos passes its errors on to the Catch below, which shows them, so a
+            ' failed update is not logged; the reset below still runs.
             Actualiza_datos()
 
             'Registra el movimiento en la bitácora de seguridad
@@ -746,7 +745,7 @@ Partial Public Class frmEys_SalMan
             cmdDatos = New SqlCommand(strDatos, cnnBDNom)
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDNom.Close()

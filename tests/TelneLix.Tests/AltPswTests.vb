@@ -50,6 +50,13 @@ Public Class AltPswTests
             Assert.Equal("No existe el empleado", frm.ErrorProv.GetError(frm.txtEmp))
         End Using
         Assert.Equal("abc", SqlStandIn.Tabla(modstrcnnBDNom, "SELECT NomEmp_Psw FROM NomEmp WHERE NomEmp_Cve = '00001'").Rows(0)(0))
+        SqlStandIn.SinBD(modstrcnnBDNom, Sub()
+                                             Using frm As New frmEys_AltPsw
+                                                 frm.Show()
+                                                 Assert.Single(Dialogos(Sub() frm.txtEmp.Text = "00001"))
+                                                 Assert.Equal("No existe el empleado", frm.ErrorProv.GetError(frm.txtEmp))
+                                             End Using
+                                         End Sub)
     End Sub
 
 End Class

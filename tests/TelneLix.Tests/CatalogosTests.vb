@@ -100,6 +100,13 @@ Public Class CatalogosTests
         End Using
         Assert.Equal({"1001" & StrDup(26, "0") & "|005|SUCURSAL|http://sucursal|10.00"}, Renglones("(SELECT NomPrm_VecEys, NomPrm_Loc, NomPrm_NomLoc, NomPrm_Url, NomPrm_MaxHrsTrab FROM NomPrm) p"))
         Assert.Equal({"M Modificación: Parámetros MaxHrsTrab  De:8.00  a:10.00"}, Bitacora())
+        SqlStandIn.Exec(modstrcnnBDNom, "UPDATE NomPrm SET NomPrm_VecEys = NULL")
+        Using frm As New frmEys_ManParametros
+            frm.Show()
+            frm.chkNomEmp.Checked = True
+            Assert.Empty(Dialogos(Sub() frm.GuardarToolStripButton.PerformClick()))
+        End Using
+        Assert.Equal("1000", SqlStandIn.Tabla(modstrcnnBDNom, "SELECT NomPrm_VecEys FROM NomPrm").Rows(0)(0))
         modVecEys = Nothing 'Otras pruebas esperan las opciones sin leer
     End Sub
 

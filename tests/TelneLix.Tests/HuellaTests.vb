@@ -86,6 +86,13 @@ Public Class HuellaTests
         Assert.False(File.Exists(Path.Combine(strRaiz, "bd", "00001_f2.m4t")))
         Assert.Equal({"Empleado 00001 registrado con éxito."}, Alta("abc"))
         Assert.True(File.Exists(Path.Combine(strRaiz, "bd", "00001_f2.m4t")))
+        SqlStandIn.SinBD(modstrcnnBDNom, Sub()
+                                             Using frm As New frmEys_AltaHuellaDigital
+                                                 frm.Show()
+                                                 Assert.Single(Dialogos(Sub() Escribe(frm.txtEmp, "1")))
+                                                 Assert.False(frm.txtPsw.Enabled)
+                                             End Using
+                                         End Sub)
     End Sub
 
     <Fact>

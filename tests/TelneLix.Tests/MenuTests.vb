@@ -75,6 +75,22 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub The_logo_deletes_the_entries_without_exit_once_a_supervisor_authorises_it()
+        SqlStandIn.Supervisor()
+        For Each strEmp As String In {"00007", "00008"}
+            SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEys VALUES (1, @p0, '001', '0', @p1, @p1, @p1, '0600', @p2, 'XXXXX', 0, '001')", strEmp, Today, If(strEmp = "00007", "XXXXX", "1400"))
+        Next
+        Dim strNums As String = "SELECT NomEys_Num FROM NomEys"
+        Using frm As New frmEys_MenuPrincipal
+            For Each strPsw As String In {"otra", "clave"}
+                Assert.Equal(2, SqlStandIn.Tabla(modstrcnnBDNom, strNums).Rows.Count)
+                Dialogos(Sub() Clic(frm.PicLogo), DialogResult.Yes, Sub(f) If TypeOf f Is frmEys_Autorizar Then Autoriza(strPsw, f) Else f.Close())
+            Next
+        End Using
+        Assert.Equal({"00008"}, SqlStandIn.Tabla(modstrcnnBDNom, strNums).Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+    End Sub
+
+    <Fact>
     Public Sub Calculadora_starts_the_calculator_of_the_utilities_folder()
         Dim antes As Integer() = Diagnostics.Process.GetProcesses().Select(Function(p) p.Id).ToArray()
         Dim textos As List(Of String)

@@ -11,8 +11,7 @@ Public Class RegistroPdvTests
         fixture.Reset()
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomEmp (NomEmp_Cve, NomEmp_Nom, NomEmp_Pat, NomEmp_Mat, NomEmp_Pue) VALUES ('00007', 'Luis', 'Mora', 'Gil', '001')")
         SqlStandIn.Exec(modstrcnnBDNom, "INSERT INTO NomFgr (NomFgr_Num, NomFgr_Dedo03) VALUES (7, @p0)", New Byte() {7, 7, 1, 2})
-        SqlStandIn.Exec(modstrCnnBDSEG, "INSERT INTO SegUsuarios (SegUsuarios_ClaveUsuario, SegUsuarios_Nombre, SegUsuarios_Password, SegUsuarios_Autorizaciones) VALUES ('0005', 'Supervisor', 'clave', '1')")
-        SqlStandIn.Exec(modstrCnnBDSEG, "INSERT INTO SegOpciones VALUES (@p0, 'Supervisor', @p1)", "0005" & modSistema, New String("0"c, 25) & "1")
+        SqlStandIn.Supervisor()
         modVecEys = "0"
         modClaveLoc = "001"
         mdecMaxHrs = 12
@@ -50,7 +49,10 @@ Public Class RegistroPdvTests
             Entrada_de_hace_ocho_horas_veinte()
             frm.NuevoToolStripButton.PerformClick()
             Clic(frm.VerificationControl)
+            ' The same finger again, with 00007 still in the box: a new entry.
+            Clic(frm.VerificationControl)
         End Using
+        Assert.Equal(2, Registros().Rows.Count)
         Dim row As DataRow = Registros().Rows(0)
         Assert.NotEqual("XXXXX", row("NomEys_Hsa"))
         Assert.Equal("0820", row("NomEys_Htr"))
@@ -72,14 +74,6 @@ Public Class RegistroPdvTests
             Assert.Equal({"Excede horas trabajadas." & vbCr & "Llame al Gerente."}, textos)
         End Using
         Assert.Equal("XXXXX", Registros().Rows(0)("NomEys_Hsa"))
-    End Sub
-
-    Private Sub Autoriza(ByVal strPassword As String, ByVal frm As Form)
-        Dim frmAut As frmEys_Autorizar = TryCast(frm, frmEys_Autorizar)
-        If frmAut Is Nothing Then Return
-        frmAut.txtUsuario.Text = "0005"
-        frmAut.txtPassword.Text = strPassword
-        frmAut.btnAceptar.PerformClick()
     End Sub
 
     <Fact>
@@ -121,6 +115,14 @@ Public Class RegistroPdvTests
             textos = Dialogos(Sub() frm.SalidaManualToolStripButton.PerformClick(), DialogResult.OK, Sub(f) Autoriza("otra", f))
         End Using
         Assert.Equal({"Contraseña inválida.", "Opción no autorizada"}, textos)
+        Assert.Equal(0, mAut)
+        SqlStandIn.SinBD(modstrCnnBDSEG, Sub()
+                                             Using frm As New frmEys_RegistroHuellaPdv
+                                                 frm.Show()
+                                                 textos = Dialogos(Sub() frm.SalidaManualToolStripButton.PerformClick(), DialogResult.OK, Sub(f) Autoriza("clave", f))
+                                             End Using
+                                         End Sub)
+        Assert.Equal("Opción no autorizada", textos.Last())
         Assert.Equal(0, mAut)
         Using frmSal As New frmEys_SalMan
             frmSal.Show()

@@ -74,6 +74,24 @@ Public Class SqlStandIn
         Next
     End Sub
 
+    ''' <summary>Runs accion with strCnn naming a catalog the server lacks, as when the database can't be
+    ''' reached (no retry of the login), then gives strCnn back its value.</summary>
+    Public Shared Sub SinBD(ByRef strCnn As String, ByVal accion As Action)
+        Dim strAnterior As String = strCnn
+        strCnn = Cadena("BDFalta") & ";ConnectRetryCount=0"
+        Try
+            accion()
+        Finally
+            strCnn = strAnterior
+        End Try
+    End Sub
+
+    ''' <summary>The supervisor 0005, password "clave", authorised for entries and exits (option 26).</summary>
+    Public Shared Sub Supervisor()
+        Exec(modstrCnnBDSEG, "INSERT INTO SegUsuarios (SegUsuarios_ClaveUsuario, SegUsuarios_Nombre, SegUsuarios_Password, SegUsuarios_Autorizaciones) VALUES ('0005', 'Supervisor', 'clave', '1')")
+        Exec(modstrCnnBDSEG, "INSERT INTO SegOpciones VALUES (@p0, 'Supervisor', @p1)", "0005" & modSistema, New String("0"c, 25) & "1")
+    End Sub
+
     ''' <summary>Runs a statement with @p0, @p1... parameters; returns the rows it touched.</summary>
     Public Shared Function Exec(ByVal strCnn As String, ByVal strSql As String, ParamArray valores() As Object) As Integer
         Using cnn As New SqlConnection(strCnn)

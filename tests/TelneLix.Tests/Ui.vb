@@ -22,6 +22,15 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Answers frmEys_Autorizar as the supervisor 0005 of SqlStandIn.Supervisor; other forms are left alone.</summary>
+    Public Sub Autoriza(ByVal strPassword As String, ByVal frm As Form)
+        Dim frmAut As frmEys_Autorizar = TryCast(frm, frmEys_Autorizar)
+        If frmAut Is Nothing Then Return
+        frmAut.txtUsuario.Text = "0005"
+        frmAut.txtPassword.Text = strPassword
+        frmAut.btnAceptar.PerformClick()
+    End Sub
+
     Private Sub Invoca(ByVal ctl As Control, ByVal strMetodo As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(strMetodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {e})
     End Sub
