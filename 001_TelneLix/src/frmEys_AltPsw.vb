@@ -502,7 +502,7 @@ Public Class frmEys_AltPsw
         Finally
             cmdDep.Dispose()
             dapDep.Dispose()
-            darDep.Close()
+            darDep?.Close()
             cnnBDNomDep.Close()
             cnnBDNomDep.Dispose()
         End Try

@@ -27,12 +27,14 @@ Partial Public Class frmEys_MenuPrincipal
         If Not File.Exists(strFue) Then
             MessageBox.Show("No exite la utileria SNC_Export.exe" & Chr(13) & "Reinstale el software.", "Proceso cancelado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
+            Exit Sub
         End If
 
         strFue = strPF & strDirSie & "\Entradas y Salidas\POSB_CSV"
         If Not File.Exists(strFue) Then
             MessageBox.Show("No exite el archivo POSB_CSV" & Chr(13) & "Reinstale el software.", "Proceso cancelado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
+            Exit Sub
         End If
 
 
@@ -193,8 +195,10 @@ Partial Public Class frmEys_MenuPrincipal
 
             cmdDatos = New SqlCommand(strDatos, cnnBDNom)
             cmdDatos.ExecuteNonQuery()
+            bolError = False
 
         Catch
+            bolError = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose() 'Liberar recursos
@@ -348,6 +352,7 @@ Partial Public Class frmEys_MenuPrincipal
             Finally
                 dapNom.Dispose() 'Liberar recursos
             End Try
+            If bolError Then Exit Sub
             Beep()
             MessageBox.Show("Registros de entrada sin salida borrados.", "Fin de proceso.", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If

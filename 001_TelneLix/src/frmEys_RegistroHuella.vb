@@ -1052,7 +1052,7 @@ Public Class frmEys_RegistroHuella
 
             Else
                 fraEntrada.Visible = True
-                fraSalida.Visible = True
+                fraSalida.Visible = False
                 lblEnt.ForeColor = Color.Green
                 lblSal.ForeColor = Color.Green
                 lblHrs.ForeColor = Color.Green
