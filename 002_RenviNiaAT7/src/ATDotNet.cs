@@ -1759,10 +1759,11 @@ namespace RenviNia.AT7
         {
             try
             {
-                // The StringBuilder is seeded with the previous name, and its capacity is what the
-                // native side can write into. Starting with an empty string begins the
-                // enumeration, and each later call continues from the name passed in.
-                System.Text.StringBuilder sb = new System.Text.StringBuilder(sensorName);
+                // The StringBuilder is seeded with the previous name, and its capacity of 256
+                // characters is what the native side can write into, however short that name is.
+                // Starting with an empty string begins the enumeration, and each later call
+                // continues from the name passed in.
+                System.Text.StringBuilder sb = new System.Text.StringBuilder(sensorName, 256);
                 Int16 retVal = 0;
                 if (IntPtr.Size == 4)
                     retVal = ATGetNextSensorNameW(sb);

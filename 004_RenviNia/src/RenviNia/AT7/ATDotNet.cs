@@ -2518,9 +2518,9 @@ namespace RenviNia.AT7
 		{
 			try
 			{
-				// The builder's initial capacity comes from the incoming string, so the length of
-				// that string sets how much room the native call has to write the name into.
-				StringBuilder sn = new StringBuilder(sensorName);
+				// The builder holds 256 characters whatever the length of the incoming string, so
+				// the native call has room to write a name longer than the one passed in.
+				StringBuilder sn = new StringBuilder(sensorName, 256);
 
 				short ret = 0;
 
