@@ -172,6 +172,14 @@ namespace LectorHuellaSDK.Tests
             Assert.Equal(new byte[] { 4, 5 }, leida);
         }
 
+        [Fact]
+        public void Un_boton_sin_imagen_de_fondo_se_pinta()
+        {
+            using (AlphaButton boton = new AlphaButton())
+            using (System.Drawing.Bitmap destino = new System.Drawing.Bitmap(100, 30))
+                boton.DrawToBitmap(destino, new System.Drawing.Rectangle(0, 0, 100, 30));
+        }
+
         private static IntPtr Plantilla(params byte[] bytes)
         {
             IntPtr plantilla = Marshal.AllocHGlobal(bytes.Length);

@@ -27,6 +27,10 @@ namespace LectorHuellaSDK
             {
                 huella2 = null;
             }
+            finally
+            {
+                huella.Dispose();
+            }
             return huella2;
         }
 
@@ -43,6 +47,10 @@ namespace LectorHuellaSDK
                 // rethrown.
                 MessageBox.Show("Detalles del error: " + exception.Message, "Error en Pantalla de Lector", MessageBoxButtons.OK, MessageBoxIcon.Hand);
             }
+            finally
+            {
+                huella.Dispose();
+            }
         }
 
         public void MuestraPantallaUsuarios()
@@ -55,6 +63,10 @@ namespace LectorHuellaSDK
             catch (Exception exception)
             {
                 MessageBox.Show("Detalles del error: " + exception.Message, "Error en Pantalla de Lector", MessageBoxButtons.OK, MessageBoxIcon.Hand);
+            }
+            finally
+            {
+                huella.Dispose();
             }
         }
 
@@ -80,6 +92,10 @@ namespace LectorHuellaSDK
             catch (Exception)
             {
                 huella2 = null;
+            }
+            finally
+            {
+                huella.Dispose();
             }
             return huella2;
         }
@@ -107,6 +123,10 @@ namespace LectorHuellaSDK
             catch (Exception)
             {
                 return false;
+            }
+            finally
+            {
+                huella.Dispose();
             }
         }
     }

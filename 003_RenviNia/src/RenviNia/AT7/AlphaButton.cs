@@ -62,8 +62,9 @@ namespace RenviNia.AT7
                 ButtonImages = new Bitmap(this.BackgroundImage);
                 imageWidth = ButtonImages.Width / 3;
                 imageHeight = ButtonImages.Height / 2;
-                GraphicsPath path = CreateRegion.CalculateControlGraphicsPath(ButtonImages.Clone(new Rectangle(0, 0, imageWidth, imageHeight), ButtonImages.PixelFormat));
-                this.Region = new System.Drawing.Region(path);
+                using (Bitmap tile = ButtonImages.Clone(new Rectangle(0, 0, imageWidth, imageHeight), ButtonImages.PixelFormat))
+                using (GraphicsPath path = CreateRegion.CalculateControlGraphicsPath(tile))
+                    this.Region = new System.Drawing.Region(path);
             }
         }
 
@@ -213,8 +214,8 @@ namespace RenviNia.AT7
         protected override void OnPaint(PaintEventArgs pea)
         {
             // Loads the tiles without building a region, in case painting runs before
-            // BackgroundImageChanged.
-            if (ButtonImages == null) //If by chance this does not have a background image
+            // BackgroundImageChanged. Without a background image there are no tiles to draw.
+            if (ButtonImages == null && this.BackgroundImage != null) //If by chance the tiles are not loaded yet
             {
                 ButtonImages = new Bitmap(this.BackgroundImage);
                 imageWidth = ButtonImages.Width / 3;
@@ -281,6 +282,7 @@ namespace RenviNia.AT7
                 // Set the borders on the transparent background
                 g.DrawImage((Image)ButtonImages, enlargeRectangle, xOffset, yOffset, imageWidth,
                     imageHeight, GraphicsUnit.Pixel, attr);
+                attr.Dispose();
             }
         }
 		#endregion
