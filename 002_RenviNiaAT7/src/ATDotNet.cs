@@ -1941,6 +1941,7 @@ namespace RenviNia.AT7
         /// <returns>This function returns AT_OK if successful, otherwise an error code.</returns>
         public Int16 CopyImagePixels(ref System.Drawing.Bitmap pixelData, IntPtr dispImage)
         {
+            IntPtr pixelBuffer = IntPtr.Zero;
             try
             {
                 // Allocate pixel buffer
@@ -1949,14 +1950,19 @@ namespace RenviNia.AT7
                 // needs 60000 bytes. The caller must size the bitmap like the display image,
                 // because the native copy fills the buffer from dispImage, not from the bitmap's
                 // size.
-                IntPtr pixelBuffer = System.Runtime.InteropServices.Marshal.AllocHGlobal(sizeOfBuf);
+                pixelBuffer = System.Runtime.InteropServices.Marshal.AllocHGlobal(sizeOfBuf);
 
                 Int16 retVal = 0;
-                // The return code is kept but not checked before the conversion. The conversion
-                // runs whatever the result, and retVal is reported to the caller afterwards.
+                // On a failed copy the buffer holds nothing, so the bitmap is left as it was and
+                // retVal is reported to the caller.
                 if (IntPtr.Size == 4)
                     retVal = ATCopyImagePixels(pixelBuffer, dispImage);
                 else retVal = ATCopyImagePixels64(pixelBuffer, dispImage);
+                if (retVal != AT_OK)
+                {
+                    System.Runtime.InteropServices.Marshal.FreeHGlobal(pixelBuffer);
+                    return retVal;
+                }
 
                 // Transformation 1: Convert
                 System.Drawing.Imaging.BitmapData datBitmapData =
@@ -1985,6 +1991,7 @@ namespace RenviNia.AT7
             }
             catch (System.Exception ex)
             {
+                System.Runtime.InteropServices.Marshal.FreeHGlobal(pixelBuffer);
                 System.Diagnostics.Trace.WriteLine("ERR RenviNia_CopyImagePixels: " + ex.Message);
                 return AT_FUNCTION_FAILED;
             }

@@ -173,6 +173,17 @@ namespace LectorHuellaSDK.Tests
         }
 
         [Fact]
+        public void Database_llena_no_agrega_otra_plantilla()
+        {
+            Database bd = new Database(new ATDotNet());
+            bd.SyncStorage(string.Empty);
+            for (int i = 0; i < Database.MAX_TEMPLATES; i++)
+                Assert.True(bd.AddUser("u" + i, 1, Plantilla(1), 1));
+            Assert.False(bd.AddUser("otro", 1, Plantilla(2), 1));
+            Assert.Equal(Database.MAX_TEMPLATES, bd.m_userCount);
+        }
+
+        [Fact]
         public void Un_boton_sin_imagen_de_fondo_se_pinta()
         {
             using (AlphaButton boton = new AlphaButton())

@@ -64,6 +64,8 @@ namespace LectorHuellaSDK
             }
             catch (Exception)
             { return null; }
+            finally
+            { PantallaLector.Dispose(); }
         }
 
         /// <summary>
@@ -85,6 +87,8 @@ namespace LectorHuellaSDK
             }
             catch (Exception)
             { return null; }
+            finally
+            { PantallaLector.Dispose(); }
         }
 
         /// <summary>
@@ -109,6 +113,8 @@ namespace LectorHuellaSDK
             }
             catch (Exception)
             { return false; }
+            finally
+            { PantallaLector.Dispose(); }
         }
 
         /// <summary>
@@ -125,6 +131,10 @@ namespace LectorHuellaSDK
             {
                 System.Windows.Forms.MessageBox.Show("Detalles del error: " + ex.Message, "Error en Pantalla de Lector", MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
+            finally
+            {
+                PantallaLector.Dispose();
+            }
         }
 
         public void MuestraPantallaUsuarios()
@@ -137,6 +147,10 @@ namespace LectorHuellaSDK
             catch (Exception ex)
             {
                 System.Windows.Forms.MessageBox.Show("Detalles del error: " + ex.Message, "Error en Pantalla de Lector", MessageBoxButtons.OK, MessageBoxIcon.Error);
+            }
+            finally
+            {
+                PantallaBaseDatos.Dispose();
             }
 
         }

@@ -1910,6 +1910,7 @@ namespace RenviNia.AT7
 		/// AT_FAILED</returns>
 		public short CopyImagePixels(ref Bitmap pixelData, IntPtr dispImage)
 		{
+			IntPtr p = IntPtr.Zero;
 			try
 			{
 				// One byte of gray per pixel, so the native buffer holds exactly width times
@@ -1917,9 +1918,9 @@ namespace RenviNia.AT7
 				// GetImageXYSizes, or the native copy and this loop disagree on the length.
 				int size = pixelData.Width * pixelData.Height;
 
-				// Unmanaged scratch buffer that receives the raw gray pixels. It is freed at the
-				// end of the method once the bitmap has been filled.
-				IntPtr p = Marshal.AllocHGlobal(size);
+				// Unmanaged scratch buffer that receives the raw gray pixels. It is freed before
+				// the method returns, on every path.
+				p = Marshal.AllocHGlobal(size);
 
 				short ret = 0;
 
@@ -1930,6 +1931,13 @@ namespace RenviNia.AT7
 				else
 				{
 					ret = ATCopyImagePixels64(p, dispImage);
+				}
+
+				// On a failed copy the buffer holds nothing, so the bitmap is left as it was.
+				if (ret != AT_OK)
+				{
+					Marshal.FreeHGlobal(p);
+					return ret;
 				}
 
 				// Locked as 32-bit ARGB so each pixel is exactly four bytes. With that format
@@ -1963,12 +1971,13 @@ namespace RenviNia.AT7
 				pixelData.UnlockBits(bmpData);
 				Marshal.FreeHGlobal(p);
 
-				// ret is the native copy result. The bitmap has been overwritten from the buffer
-				// whatever that result is.
+				// ret is the native copy result, AT_OK here, and the bitmap has been overwritten
+				// from the buffer.
 				return ret;
 			}
 			catch(Exception ex)
 			{
+				Marshal.FreeHGlobal(p);
 				Trace.WriteLine("ERR RenviNia_CopyImagePixels: " + ex.Message);
 				return AT_FUNCTION_FAILED;
 			}
@@ -2611,7 +2620,7 @@ namespace RenviNia.AT7
 				case AT_API_NAV_DATA_RDY:
 					return "NAV_DATA_RDY";
 				case AT_API_SWIPE_TOO_SHORT:
-					return "SWIPE_TOO_FAST";
+					return "SWIPE_TOO_SHORT";
 				case AT_API_SWIPE_TOO_SKEWED:
 					return "SWIPE_TOO_SKEWED";
 				case AT_API_SWIPE_TOO_FAR_LEFT:
@@ -2732,7 +2741,7 @@ namespace RenviNia.AT7
 				case AT_SWIPE_TOO_SLOW:
 					return "SWIPE_TOO_SLOW";
 				case AT_SWIPE_TOO_SHORT:
-					return "SWIPE_TOO_FAST";
+					return "SWIPE_TOO_SHORT";
 				case AT_SWIPE_TOO_SKEWED:
 					return "SWIPE_TOO_SKEWED";
 				case AT_SWIPE_TOO_FAR_LEFT:

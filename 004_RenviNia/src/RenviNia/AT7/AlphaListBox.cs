@@ -48,10 +48,11 @@ namespace RenviNia.AT7
             if (bmBackground == null)
             {
                 Rectangle bAreaP = new Rectangle(this.Left, this.Top, this.ClientSize.Width, this.ClientSize.Height);
-                bmBackground = new Bitmap(Parent.BackgroundImage).Clone(bAreaP, Parent.BackgroundImage.PixelFormat);
+                using (Bitmap bmParent = new Bitmap(Parent.BackgroundImage))
+                    bmBackground = bmParent.Clone(bAreaP, Parent.BackgroundImage.PixelFormat);
             }
 
-            Rectangle targetRect = new Rectangle(0, pea.ClipRectangle.Top, this.ClientSize.Width, pea.ClipRectangle.Height);
+            Rectangle targetRect = pea.ClipRectangle;
             GraphicsUnit unit = GraphicsUnit.Pixel;
 
             pea.Graphics.DrawImage(bmBackground, pea.ClipRectangle, targetRect, unit);
@@ -66,7 +67,7 @@ namespace RenviNia.AT7
             // does not show through.
             e.Graphics.DrawImage(Parent.BackgroundImage, e.Bounds, targetRect, unit);
 
-            if (e.Index < this.Items.Count)
+            if (e.Index >= 0 && e.Index < this.Items.Count)
                 e.Graphics.DrawString(this.Items[e.Index].ToString(),
                     this.Font, Brushes.Gold, e.Bounds.Left, e.Bounds.Top);
         }

@@ -336,12 +336,14 @@ namespace RenviNia.AT7
         /// </summary>
         public bool LoadTemplate(string filePath)
         {
+            FileStream strm = null;
+            IntPtr pTemplate = IntPtr.Zero;
             try
             {
                 //==========
                 //  open and load existing template file
                 //==========
-                FileStream strm = new FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.Read);
+                strm = new FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.Read);
                 BinaryReader reader = new BinaryReader(strm);
 
                 m_templates[m_userCount].fileSize = reader.ReadUInt32();
@@ -360,7 +362,7 @@ namespace RenviNia.AT7
 
                 int tSize = reader.ReadInt32();
                 m_templates[m_userCount].templateSize = (uint)tSize;
-                m_templates[m_userCount].template = Marshal.AllocHGlobal(tSize);
+                m_templates[m_userCount].template = pTemplate = Marshal.AllocHGlobal(tSize);
                 byte[] templateBytes = new byte[tSize];
                 templateBytes = reader.ReadBytes(tSize);
                 Marshal.Copy(templateBytes, 0, m_templates[m_userCount].template, tSize);
@@ -374,6 +376,10 @@ namespace RenviNia.AT7
             }
             catch (Exception ex)
             {
+                // The entry was not counted, so its file and buffer are released here.
+                if (strm != null)
+                    strm.Close();
+                Marshal.FreeHGlobal(pTemplate);
                 Console.WriteLine("LoadTemplate => FileStream/BinaryWriter err: {0}", ex.ToString());
                 return false;
             }
@@ -382,10 +388,14 @@ namespace RenviNia.AT7
 
         /// <summary>
         /// Takes ownership of template, which is freed on update or delete. The entry is counted
-        /// before the storage write, so a false return still leaves it in memory.
+        /// before the storage write, so a false return still leaves it in memory. With
+        /// MAX_TEMPLATES entries already held, nothing is added, template stays the caller's and
+        /// false is returned.
         /// </summary>
         public bool AddUser(string userName, int iFinger, IntPtr template, int tSize)
         {
+            if (m_userCount >= MAX_TEMPLATES)
+                return false;
             m_templates[m_userCount].userName = userName;
             m_templates[m_userCount].password = "";
             m_templates[m_userCount].templateSize = (uint)tSize;
@@ -409,6 +419,7 @@ namespace RenviNia.AT7
             {
                 byte idx = 0;
                 short status = renvinia.PBA_AddTemplate(VENDOR_KEY, template, pBlob, (uint)blobSize, ref idx);
+                Marshal.FreeHGlobal(pBlob);
                 // The index is stored even when the add fails, since it is copied before the
                 // status check.
                 m_templates[m_userCount - 1].pbaIndex = idx;
@@ -420,6 +431,8 @@ namespace RenviNia.AT7
             }
             else
             {
+                Marshal.FreeHGlobal(pBlob);
+                FileStream strm = null;
                 try
                 {
                     // E.g. "ana" with finger 2 gives ana_f2.m4t in the folder. The check rejects
@@ -431,13 +444,14 @@ namespace RenviNia.AT7
                         return false;
                     }
                     // FileMode.Create overwrites an existing file for the same name and finger.
-                    FileStream strm = new FileStream(fileName, FileMode.Create, FileAccess.Write, FileShare.Write);
+                    strm = new FileStream(fileName, FileMode.Create, FileAccess.Write, FileShare.Write);
                     BinaryWriter writer = new BinaryWriter(strm);
 
                     writer.Write(m_templates[m_userCount - 1].fileSize);
                     writer.Write(m_templates[m_userCount - 1].finger);
                     char[] nameChar = new char[128];
-                    // A name over 128 chars throws here, and the catch returns false.
+                    // A name over 128 chars throws here, and the catch closes the file and returns
+                    // false.
                     userName.CopyTo(0, nameChar, 0, userName.Length);
                     writer.Write(nameChar, 0, 128);
                     char[] pswdChar = new char[64];
@@ -453,6 +467,8 @@ namespace RenviNia.AT7
                 }
                 catch (Exception ex)
                 {
+                    if (strm != null)
+                        strm.Close();
                     Console.WriteLine("AddUser => FileStream/BinaryWriter err: {0}", ex.ToString());
                     return false;
                 }
@@ -496,6 +512,7 @@ namespace RenviNia.AT7
             }
             else
             {
+                FileStream strm = null;
                 try
                 {
                     string fileName = m_storagePath + "\\" + userName + "_f" + iFinger + ".m4t";
@@ -504,7 +521,7 @@ namespace RenviNia.AT7
                         Console.WriteLine("UpdateUser => invalid file name: {0}", fileName);
                         return false;
                     }
-                    FileStream strm = new FileStream(fileName, FileMode.Create, FileAccess.Write, FileShare.Write);
+                    strm = new FileStream(fileName, FileMode.Create, FileAccess.Write, FileShare.Write);
                     BinaryWriter writer = new BinaryWriter(strm);
 
                     writer.Write(m_templates[i].fileSize);
@@ -523,6 +540,8 @@ namespace RenviNia.AT7
                 }
                 catch (Exception ex)
                 {
+                    if (strm != null)
+                        strm.Close();
                     Console.WriteLine("UpdateUser => FileStream/BinaryWriter err: {0}", ex.ToString());
                     return false;
                 }
