@@ -1759,10 +1759,11 @@ namespace RenviNia.AT7
         {
             try
             {
-                // The StringBuilder is seeded with the previous name, and its capacity is what the
-                // native side can write into. Starting with an empty string begins the
-                // enumeration, and each later call continues from the name passed in.
-                System.Text.StringBuilder sb = new System.Text.StringBuilder(sensorName);
+                // The StringBuilder is seeded with the previous name, and its capacity of 256
+                // characters is what the native side can write into, however short that name is.
+                // Starting with an empty string begins the enumeration, and each later call
+                // continues from the name passed in.
+                System.Text.StringBuilder sb = new System.Text.StringBuilder(sensorName, 256);
                 Int16 retVal = 0;
                 if (IntPtr.Size == 4)
                     retVal = ATGetNextSensorNameW(sb);
@@ -1940,6 +1941,7 @@ namespace RenviNia.AT7
         /// <returns>This function returns AT_OK if successful, otherwise an error code.</returns>
         public Int16 CopyImagePixels(ref System.Drawing.Bitmap pixelData, IntPtr dispImage)
         {
+            IntPtr pixelBuffer = IntPtr.Zero;
             try
             {
                 // Allocate pixel buffer
@@ -1948,14 +1950,19 @@ namespace RenviNia.AT7
                 // needs 60000 bytes. The caller must size the bitmap like the display image,
                 // because the native copy fills the buffer from dispImage, not from the bitmap's
                 // size.
-                IntPtr pixelBuffer = System.Runtime.InteropServices.Marshal.AllocHGlobal(sizeOfBuf);
+                pixelBuffer = System.Runtime.InteropServices.Marshal.AllocHGlobal(sizeOfBuf);
 
                 Int16 retVal = 0;
-                // The return code is kept but not checked before the conversion. The conversion
-                // runs whatever the result, and retVal is reported to the caller afterwards.
+                // On a failed copy the buffer holds nothing, so the bitmap is left as it was and
+                // retVal is reported to the caller.
                 if (IntPtr.Size == 4)
                     retVal = ATCopyImagePixels(pixelBuffer, dispImage);
                 else retVal = ATCopyImagePixels64(pixelBuffer, dispImage);
+                if (retVal != AT_OK)
+                {
+                    System.Runtime.InteropServices.Marshal.FreeHGlobal(pixelBuffer);
+                    return retVal;
+                }
 
                 // Transformation 1: Convert
                 System.Drawing.Imaging.BitmapData datBitmapData =
@@ -1984,6 +1991,7 @@ namespace RenviNia.AT7
             }
             catch (System.Exception ex)
             {
+                System.Runtime.InteropServices.Marshal.FreeHGlobal(pixelBuffer);
                 System.Diagnostics.Trace.WriteLine("ERR RenviNia_CopyImagePixels: " + ex.Message);
                 return AT_FUNCTION_FAILED;
             }

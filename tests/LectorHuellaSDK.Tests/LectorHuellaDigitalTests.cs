@@ -172,6 +172,25 @@ namespace LectorHuellaSDK.Tests
             Assert.Equal(new byte[] { 4, 5 }, leida);
         }
 
+        [Fact]
+        public void Database_llena_no_agrega_otra_plantilla()
+        {
+            Database bd = new Database(new ATDotNet());
+            bd.SyncStorage(string.Empty);
+            for (int i = 0; i < Database.MAX_TEMPLATES; i++)
+                Assert.True(bd.AddUser("u" + i, 1, Plantilla(1), 1));
+            Assert.False(bd.AddUser("otro", 1, Plantilla(2), 1));
+            Assert.Equal(Database.MAX_TEMPLATES, bd.m_userCount);
+        }
+
+        [Fact]
+        public void Un_boton_sin_imagen_de_fondo_se_pinta()
+        {
+            using (AlphaButton boton = new AlphaButton())
+            using (System.Drawing.Bitmap destino = new System.Drawing.Bitmap(100, 30))
+                boton.DrawToBitmap(destino, new System.Drawing.Rectangle(0, 0, 100, 30));
+        }
+
         private static IntPtr Plantilla(params byte[] bytes)
         {
             IntPtr plantilla = Marshal.AllocHGlobal(bytes.Length);
