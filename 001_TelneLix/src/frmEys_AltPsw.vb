@@ -152,7 +152,7 @@ Public Class frmEys_AltPsw
     Dim strNomCom As String
     Dim bLoad As Boolean = True
 
-    Private Sub frmCnt_AltaInsMp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEys_AltPsw_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then
             strPF = Environment.GetEnvironmentVariable("programfiles(x86)")
@@ -192,7 +192,7 @@ Public Class frmEys_AltPsw
         txtEmp.Focus()
     End Sub
 
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmEys_AltPsw_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Dispose_Imagen()
     End Sub
 

@@ -104,7 +104,7 @@ Public Class frmEys_AltaHuellaDigital
 
 #End Region
 #Region " Eventos del formulario "
-    Private Sub frmCnt_AltaInsMp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEys_AltaHuellaDigital_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then
@@ -133,7 +133,7 @@ Public Class frmEys_AltaHuellaDigital
         txtEmp.Focus()
 
     End Sub
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmEys_AltaHuellaDigital_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Dispose_Imagen()
 
     End Sub

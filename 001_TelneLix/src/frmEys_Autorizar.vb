@@ -39,27 +39,27 @@ Public Class frmEys_Autorizar
 
 #End Region 'Windows Form Designer generated code
 
-    Private Sub frmCnt_Acceso_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEys_Autorizar_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         modPassword = False  'Inicializa bandera bera de activción de menú principal
         Msg_Error() 'Asigna mensajes de error
         intI = 0
-        Dim cls_Resize As New claseResizeForm
-        cls_Resize.ResizeForm(Me, mWidht, mHeight)
+        Dim claResizeForm As New claseResizeForm
+        claResizeForm.ResizeForm(Me, mWidht, mHeight)
         Call CenterToScreen()
-        Dim Logo As New claseLogoSierra
-        Logo.clase_ExhibeLogo()    'Llamada para obtener información del Logo.
+        Dim claLogoSierra As New claseLogoSierra
+        claLogoSierra.clase_ExhibeLogo()    'Llamada para obtener información del Logo.
         Try
-            PicLogo.Image = Logo.clase_picLogo1c    'Asigna información de Logo.
+            PicLogo.Image = claLogoSierra.clase_picLogo1c    'Asigna información de Logo.
         Catch ex As Exception
         End Try
         Try
-            Me.Icon = Logo.clase_icon   'Asigna información de Icono.
+            Me.Icon = claLogoSierra.clase_icon   'Asigna información de Icono.
         Catch ex As Exception
         End Try
         txtPassword.Focus()
     End Sub
 
-    Private Sub btnAceptar_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAceptar.Click
+    Private Sub btnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAceptar.Click
         If Not ValidaCampos() Then
             Exit Sub
         End If

@@ -53,7 +53,7 @@ Public Class frmEys_ImpReportes
     Dim strDirSie As String = "\Nubaria Soft"
     Dim strDirEys As String = "\Nomina\Reps"
 
-    Private Sub frmCnt_ImpReportes_Load(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEys_ImpReportes_Load(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' strPF has to be set before ExhibeReporte runs, because case 9 builds its file path from
         ' it. Only a value of exactly "AMD64" selects the (x86) folder; any other value reads
         ' programfiles.
@@ -70,23 +70,23 @@ Public Class frmEys_ImpReportes
         Cursor.Current = Cursors.Default
         ' Resizing and centering happen after the report is bound, so the viewer is sized along
         ' with the form.
-        Dim clase_resize As claseResizeForm = New claseResizeForm
-        clase_resize.ResizeForm(Me, mWidht, mHeight)
+        Dim claResizeForm As claseResizeForm = New claseResizeForm
+        claResizeForm.ResizeForm(Me, mWidht, mHeight)
         Me.CenterToScreen()
 
-        Dim clase_logo As claseLogoSierra = New claseLogoSierra
-        clase_logo.clase_ExhibeLogo()
+        Dim claLogoSierra As claseLogoSierra = New claseLogoSierra
+        claLogoSierra.clase_ExhibeLogo()
 
         ' A failure to load the icon is ignored so the form still opens.
         Try
-            Me.Icon = clase_logo.clase_icon
+            Me.Icon = claLogoSierra.clase_icon
         Catch ex As Exception
 
         End Try
 
     End Sub
 
-    Private Sub frmCnt_ImpReportes_Closed(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmEys_ImpReportes_Closed(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
     End Sub
 
     Private Sub ExhibeReporte()

@@ -64,8 +64,8 @@ Public Class frmEys_ManParametros
         Exhibe_parametros()
         Consultar_Locs()
         Verifica_botones()
-        Dim frmResizeForm As New claseResizeForm
-        frmResizeForm.ResizeForm(Me, mWidht, mHeight) 'Inicializa el tamaño y ubicación del formulario
+        Dim claResizeForm As New claseResizeForm
+        claResizeForm.ResizeForm(Me, mWidht, mHeight) 'Inicializa el tamaño y ubicación del formulario
         Me.CenterToScreen()
         Dim claLogoSierra As New claseLogoSierra
         claLogoSierra.clase_ExhibeLogo()

@@ -15,8 +15,8 @@ Partial Public Class frmEys_MenuPrincipal
     ''' </summary>
     Private Sub frmEys_MenuPrincipal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim mLogo As claseLogoSierra
-        Dim mResize As claseResizeForm
+        Dim claLogoSierra As claseLogoSierra
+        Dim claResizeForm As claseResizeForm
         Dim dtmFecVal As Date
         Leer_mMet() '50
 
@@ -490,24 +490,24 @@ Partial Public Class frmEys_MenuPrincipal
         End If
 
         ' The form is resized before CenterToScreen so that centering uses the final size.
-        mResize = New claseResizeForm
-        mResize.ResizeForm(Me, mWidht, mHeight)
+        claResizeForm = New claseResizeForm
+        claResizeForm.ResizeForm(Me, mWidht, mHeight)
 
         Me.CenterToScreen()
 
-        mLogo = New claseLogoSierra
-        mLogo.clase_ExhibeLogo()
+        claLogoSierra = New claseLogoSierra
+        claLogoSierra.clase_ExhibeLogo()
 
         ' If the logo cannot be loaded, the default image stays.
         Try
-            picLogoM.Image = mLogo.clase_picLogo2m
+            picLogoM.Image = claLogoSierra.clase_picLogo2m
         Catch expPic As Exception
 
         End Try
 
 
         Try
-            Me.Icon = mLogo.clase_icon
+            Me.Icon = claLogoSierra.clase_icon
         Catch expIcon As Exception
 
         End Try
@@ -542,7 +542,7 @@ Partial Public Class frmEys_MenuPrincipal
     ''' For mMet 0 the close-session dialog is shown. The exit is registered only when startup
     ''' reached the entry record.
     ''' </summary>
-    Private Sub frmCom_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmEys_MenuPrincipal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         If mMet = 0 Then
             Cursor.Current = Cursors.WaitCursor
             Dim frmCerSes As New frmEys_CerrarSesion

@@ -218,9 +218,9 @@ Public Class frmEys_RegistroHuella
         InitializeComponent()
     End Sub
 
-    '   frmCnt_AltaInsMp_Load(sender, e)
+    '   frmEys_RegistroHuella_Load(sender, e)
     '   Carga inicial del formulario
-    Private Sub frmCnt_AltaInsMp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEys_RegistroHuella_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then
             strPF = Environment.GetEnvironmentVariable("programfiles(x86)")
@@ -247,9 +247,9 @@ Public Class frmEys_RegistroHuella
         txtEmp.Focus()
     End Sub
 
-    '   frmCnt_AltaConc_Closed(sender, e)
+    '   frmEys_RegistroHuella_Closed(sender, e)
     '   Libera la imagen y detiene el reloj al cerrar el formulario
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmEys_RegistroHuella_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Dispose_Imagen()
         Timer1.Enabled = False
     End Sub

@@ -151,7 +151,7 @@ Public Class frmEys_RegistroHuellaPdv
         InitializeComponent()
     End Sub
 
-    Private Sub frmCnt_AltaInsMp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEys_RegistroHuellaPdv_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' On a 64-bit process architecture the 32-bit Program Files folder is chosen.
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then
@@ -177,24 +177,24 @@ Public Class frmEys_RegistroHuellaPdv
         ' day.
         intDia = Today.DayOfYear
         Timer1.Enabled = True
-        Dim claLogo As claseLogoSierra
-        Dim claResize As New claseResizeForm
-        claResize.ResizeForm(Me, Module1.mWidht, Module1.mHeight)
+        Dim claLogoSierra As claseLogoSierra
+        Dim claResizeForm As New claseResizeForm
+        claResizeForm.ResizeForm(Me, Module1.mWidht, Module1.mHeight)
         CenterToScreen()
-        claLogo = New claseLogoSierra
-        claLogo.clase_ExhibeLogo()
+        claLogoSierra = New claseLogoSierra
+        claLogoSierra.clase_ExhibeLogo()
         Try
-            PicLogo.Image = claLogo.clase_picLogo1c
+            PicLogo.Image = claLogoSierra.clase_picLogo1c
         Catch ex As Exception
         End Try
         Try
-            Me.Icon = claLogo.clase_icon
+            Me.Icon = claLogoSierra.clase_icon
         Catch ex As Exception
         End Try
         txtEmp.Focus()
     End Sub
 
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmEys_RegistroHuellaPdv_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Dispose_Imagen()
         Timer1.Enabled = False
     End Sub

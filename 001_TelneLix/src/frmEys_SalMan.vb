@@ -198,7 +198,7 @@ Partial Public Class frmEys_SalMan
     Dim bolGra As Boolean
 
 
-    Private Sub frmCnt_AltaInsMp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEys_SalMan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Toma las variables de la ruta de archivos de la PC
         strPF = Environment.GetEnvironmentVariable("processor_architecture")
         ' Either branch yields the 32-bit Program Files folder on 64-bit Windows. A 64-bit process
@@ -243,25 +243,25 @@ Partial Public Class frmEys_SalMan
         Timer1.Enabled = True
 
         'Muestra la figura del moño del cintillo
-        Dim REFORMAR As New claseResizeForm
-        REFORMAR.ResizeForm(Me, mWidht, mHeight)
+        Dim claResizeForm As New claseResizeForm
+        claResizeForm.ResizeForm(Me, mWidht, mHeight)
 
         CenterToScreen()
-        Dim LOGO As New claseLogoSierra
-        LOGO.clase_ExhibeLogo()
+        Dim claLogoSierra As New claseLogoSierra
+        claLogoSierra.clase_ExhibeLogo()
         Try
-            PicLogo.Image = LOGO.clase_picLogo1c
+            PicLogo.Image = claLogoSierra.clase_picLogo1c
         Catch ex As Exception
         End Try
         Try
-            Me.Icon = LOGO.clase_icon
+            Me.Icon = claLogoSierra.clase_icon
         Catch ex As Exception
         End Try
         txtEmp.Focus()
 
     End Sub
 
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmEys_SalMan_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         'Libera los recursos del objeto imagen
         Dispose_Imagen()
         Timer1.Enabled = False
