@@ -158,12 +158,12 @@ Public Class frmEys_AltaHuellaDigital
                 End Try
 
             Case 6 'Empleados registrados con huella digital
-                Dim regist As New LectorHuellaSDK.LectorHuellaDigital
-                regist.MuestraPantallaUsuarios()
+                Dim lector As New LectorHuellaSDK.LectorHuellaDigital
+                lector.MuestraPantallaUsuarios()
 
             Case 8 'Registrar huella Digital
-                Dim regist As New LectorHuellaSDK.LectorHuellaDigital
-                regist.MuestraPantallaLector()
+                Dim lector As New LectorHuellaSDK.LectorHuellaDigital
+                lector.MuestraPantallaLector()
         End Select
     End Sub
     Private Sub btnGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -721,10 +721,10 @@ Public Class frmEys_AltaHuellaDigital
 #Region "Registrar huella"
     Private Sub Registrar_Huella()
 
-        Dim registro As New LectorHuellaSDK.LectorHuellaDigital
-        Dim clase_usuario As New LectorHuellaSDK.UsuarioHuella()
+        Dim lector As New LectorHuellaSDK.LectorHuellaDigital
+        Dim clase_usuario As LectorHuellaSDK.UsuarioHuella
         Try
-            clase_usuario = registro.RegistrarUsuario(txtEmp.Text)
+            clase_usuario = lector.RegistrarUsuario(txtEmp.Text)
             If clase_usuario IsNot Nothing Then
                 Beep()
                 MessageBox.Show("Empleado " & txtEmp.Text & " registrado con éxito.")

@@ -92,7 +92,7 @@ Public Class frmEys_ManParametros
                         "NomPrm_Loc = " & PreparaStr(modClaveLoc) & _
                         " ,NomPrm_NomLoc = " & PreparaStr(modNombreLoc) & _
                         " ,NomPrm_Url = " & PreparaStr(modUrl) & _
-                        " WHERE NomPrm_Cve = " & PreparaStr("0001")
+                        " WHERE NomPrm_Cve = " & PreparaStr(strClave)
             dapLoc.UpdateCommand = New SqlCommand(strLoc, cnnBDNom)
             strDatos = strLoc
             Actualiza_datos()
@@ -278,12 +278,11 @@ Public Class frmEys_ManParametros
             strLoc = "SELECT * FROM vwLoc "
             dapLoc.SelectCommand = New SqlCommand(strLoc, cnnBDNomLoc)
             dasLoc = New DataSet()
-            ' The location view is the default view of table "grdGpo".
-            dapLoc.Fill(dasLoc, "grdGpo")
-            datLoc = dasLoc.Tables("grdGpo")
+            ' The location view is the default view of table "vwLoc".
+            dapLoc.Fill(dasLoc, "vwLoc")
+            datLoc = dasLoc.Tables("vwLoc")
             If Not dasLoc Is Nothing Then
-                davLoc = New DataView()
-                davLoc = dasLoc.Tables("grdGpo").DefaultView()
+                davLoc = dasLoc.Tables("vwLoc").DefaultView()
             End If
         Catch ex As Exception 'Tratamiento de errores
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

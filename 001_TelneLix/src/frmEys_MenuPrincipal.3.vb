@@ -329,7 +329,7 @@ Partial Public Class frmEys_MenuPrincipal
         End If
         strVectorOpciones = modOpciones
 
-        Leer_VectorAnos() '287
+        Leer_VectorAnos()
 
         ' Each system owns 4 characters of strVectorAnos. For example, modSistema 3 starts at
         ' 4*2+1 = 9 and takes characters 9 to 12.
@@ -373,7 +373,7 @@ Partial Public Class frmEys_MenuPrincipal
             End If
         End If
 
-        '361 iniciar atos para obtener el error en los strings de conexión
+        'iniciar atos para obtener el error en los strings de conexión
         '   Prueba de conexion a las dbs de autos si hay licencia
         If PruebaConexion_BDNom("", "", "") <> "" Then
             frmMsgConecSql.Close()
@@ -412,12 +412,12 @@ Partial Public Class frmEys_MenuPrincipal
         ' From here on, closing the form registers an exit in the Closed handler.
         modAccesoAutorizado = True
 
-        Leer_Parametros()               '537
+        Leer_Parametros()
 
-        Nombre_Mes()                    '538
+        Nombre_Mes()
         Calcular_UltDia()
 
-        Autoriza_botones() '548
+        Autoriza_botones()
 
         strPF = System.Environment.GetEnvironmentVariable("processor_architecture")
         If strPF = "AMD64" Then      '64 bits

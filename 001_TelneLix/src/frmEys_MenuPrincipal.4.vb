@@ -1,9 +1,6 @@
 Imports System.IO
 Imports System.Management
 Imports System.Data.SqlClient
-Imports ControlTextBoxEntero.EnteroCtl
-Imports ControlTextBoxString.StringCtl
-Imports ControlTextBoxDecimal.DecimalCtl
 Imports VB = Microsoft.VisualBasic
 
 Partial Public Class frmEys_MenuPrincipal
@@ -427,10 +424,8 @@ Partial Public Class frmEys_MenuPrincipal
    ByVal sender As System.Object,
    ByVal e As System.EventArgs
    ) Handles Timer1.Tick
-        ' Each tick rotates the logo by intIr degrees. The angle goes through a string and is
-        ' parsed back into a Single.
-        strRota = intIr
-        intIr = intIr + 1
+        ' Each tick turns the logo one degree further.
+        intGrados = intGrados + 1
 
         Dim img As New Bitmap(PicLogoF.Image)
 
@@ -455,7 +450,7 @@ Partial Public Class frmEys_MenuPrincipal
         Next i
 
         ' Rotate.
-        Dim theta As Single = CSng(Single.Parse(strRota) * Math.PI / 180.0)
+        Dim theta As Single = CSng((intGrados - 1) * Math.PI / 180.0)
         Dim sin_theta As Single = CSng(Math.Sin(theta))
         Dim cos_theta As Single = CSng(Math.Cos(theta))
         Dim X As Single
@@ -497,10 +492,10 @@ Partial Public Class frmEys_MenuPrincipal
 
         ' One full turn takes 360 ticks. After that the animation stops and waits for Timer2 to
         ' start it again.
-        If intIr > 360 Then
+        If intGrados > 360 Then
             Timer1.Enabled = False
 
-            intIr = 1
+            intGrados = 1
         End If
 
     End Sub
@@ -508,12 +503,12 @@ Partial Public Class frmEys_MenuPrincipal
    ByVal sender As System.Object,
    ByVal e As System.EventArgs
    ) Handles Timer2.Tick
-        intJr = intJr + 1
-        ' After intJr is reset to 1, Timer1 restarts intSegundos - 1 ticks later. For example,
-        ' with intSegundos = 10 it restarts after 9 ticks.
-        If intJr = intSegundos Then
+        intSegTranscurridos = intSegTranscurridos + 1
+        ' After intSegTranscurridos is reset to 1, Timer1 restarts intSegundos - 1 ticks later. For
+        ' example, with intSegundos = 10 it restarts after 9 ticks.
+        If intSegTranscurridos = intSegundos Then
             Timer1.Enabled = True
-            intJr = 1
+            intSegTranscurridos = 1
         End If
 
     End Sub

@@ -41,17 +41,13 @@ Partial Public Class frmEys_MenuPrincipal
         strArch = Mid(CurDir, 1, 2) & "\TrfCnr\Transf\notepad.exe"
         ExisteArchivo = File.Exists(strArch)
         If ExisteArchivo = False Then
-            str1 = strPF & strDirUti & "notepad.exe"
-            str2 = strArch
-            FileCopy(str1, str2)
+            FileCopy(strPF & strDirUti & "notepad.exe", strArch)
         End If
 
         strArch = Mid(CurDir, 1, 2) & "\TrfCnr\Transf\wget.exe"
         ExisteArchivo = File.Exists(strArch)
         If ExisteArchivo = False Then
-            str1 = strPF & strDirUti & "wget.exe"
-            str2 = strArch
-            FileCopy(str1, str2)
+            FileCopy(strPF & strDirUti & "wget.exe", strArch)
         End If
     End Sub
 
@@ -77,16 +73,12 @@ Partial Public Class frmEys_MenuPrincipal
 
         If Dir(Mid(CurDir, 1, 2) & "\TrfNom\SNC_Export.exe") = "" Then
             'Copiar el archivo SNC_Export.exe
-            str1 = strPF & strDirSie & "\Entradas y Salidas\SNC_Export.exe"
-            str2 = Mid(CurDir, 1, 2) & "\TrfNom\SNC_Export.exe"
-            FileCopy(str1, str2)
+            FileCopy(strPF & strDirSie & "\Entradas y Salidas\SNC_Export.exe", Mid(CurDir, 1, 2) & "\TrfNom\SNC_Export.exe")
         End If
 
         If Dir(Mid(CurDir, 1, 2) & "\TrfNom\POSB_CSV") = "" Then
             'Copiar el archivo POSB_CSV
-            str1 = strPF & strDirSie & "\Entradas y Salidas\POSB_CSV"
-            str2 = Mid(CurDir, 1, 2) & "\TrfNom\POSB_CSV"
-            FileCopy(str1, str2)
+            FileCopy(strPF & strDirSie & "\Entradas y Salidas\POSB_CSV", Mid(CurDir, 1, 2) & "\TrfNom\POSB_CSV")
         End If
     End Sub
 

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports System.Data.OleDb
-Imports ZipForge
 Imports System.Data.SqlClient
 Imports System.Security.Cryptography
 
@@ -385,10 +384,6 @@ Partial Public Class frmEys_MenuPrincipal
 #Region " Declaración de variables globales "
 
     Structure CARPETA
-        ''' <summary>
-        ''' VBFixedString applies only to VB file I/O such as FilePut and FileGet, where it fixes
-        ''' Linea at 2 characters.
-        ''' </summary>
         <VBFixedString(2)> Public Linea As String
     End Structure
 

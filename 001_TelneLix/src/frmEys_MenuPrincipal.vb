@@ -1,10 +1,6 @@
 Partial Public Class frmEys_MenuPrincipal
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' A Dim at class level is Private to this form and lives as long as the form. A value left by
-    ''' one handler is still there when the next handler runs.
-    ''' </summary>
     Dim frmMsgConecSql As frmEys_MsgConectSql
     Dim claExhibeLogo As claseExhibeLogo
     Dim claLicMacAdr As claseMacAdr
@@ -24,11 +20,6 @@ Partial Public Class frmEys_MenuPrincipal
     Dim ActualizaSskey As dllActualizaSsKey.claActSsKey
     Dim InstServSierra As dllInstServSierra.claInstServSierra
 
-    ''' <summary>
-    ''' In VB one As clause types every name in the list, so all four of these are SqlConnection.
-    ''' The same holds for every comma-separated declaration below, such as the String and Decimal
-    ''' groups.
-    ''' </summary>
     Dim cnnBDOpe, cnnBDNom, cnnBDCnt, cnnBDLoc As SqlClient.SqlConnection
     Dim strcnnBDOpe As String
     Dim cnnBDOpeCdx As SqlClient.SqlConnection
@@ -127,21 +118,12 @@ Partial Public Class frmEys_MenuPrincipal
     Dim cmdVersion As SqlClient.SqlCommand
     Dim darVersion As SqlClient.SqlDataReader
     Dim strVersion, strVector, strVectorZero As String
-    ''' <summary>
-    ''' Integer is 32-bit, so counters here hold at most 2,147,483,647. VB checks overflow by
-    ''' default and throws OverflowException instead of wrapping.
-    ''' </summary>
     Dim intVer, intKont As Integer
     Dim strDatos As String
     Dim cmdDatos As SqlClient.SqlCommand
-    Dim intIr, intJr As Integer
+    Dim intGrados, intSegTranscurridos As Integer
     Dim intSegundos As Integer
-    Dim strRota As String
 
-    ''' <summary>
-    ''' These flags start False and the Integer fields start 0. Because they are fields, a True set
-    ''' by an earlier check survives into later calls unless reset.
-    ''' </summary>
     Dim bolExisteRegistro As Boolean
     Dim bolAutorizaLicencia As Boolean
     Dim bolAutorizafecha As Boolean
@@ -172,10 +154,6 @@ Partial Public Class frmEys_MenuPrincipal
     Dim dr1, dr2 As DataRow
 
     Dim strClaveRec, strClaveBas, strFiltro, strFilRad As String
-    ''' <summary>
-    ''' Decimal keeps base-10 fractions exact: 0.1D + 0.2D equals 0.3D, which Double arithmetic does
-    ''' not give, so cost and price totals add without binary rounding drift.
-    ''' </summary>
     Dim decPmi, decPreVta, decPorCto1, decPorCto2, decCtoRec, decPde, decCtoBas As Decimal
     Dim decCto, decFr, decCtoMap, decCtoMao, decCtoEqu, decCtoDir, decManInt, decUsoHer As Decimal
     Dim decCtoInd, decCtoUni As Decimal
@@ -185,12 +163,6 @@ Partial Public Class frmEys_MenuPrincipal
     Dim intI As Integer
     Dim intOpc As Integer
     Dim intMaxOpc As Integer
-    ''' <summary>
-    ''' Holds MenuItem objects of the MainMenu model, so entries of MenuStrip1, which are
-    ''' ToolStripMenuItem, cannot be stored here. Like the other array fields declared without
-    ''' bounds, it stays Nothing until assigned or ReDim'd, and indexing it before that throws
-    ''' NullReferenceException.
-    ''' </summary>
     Dim ctrlMenu() As MenuItem
     Dim strClave, strClaveCnt As String
     Dim intAA As Integer
@@ -199,7 +171,6 @@ Partial Public Class frmEys_MenuPrincipal
     Dim strPathFs, strDirSie, strDirUti, strDirAtw As String
     Dim strPF As String
     Dim strPathWget As String
-    Dim str1, str2 As String
     Dim strPathCalc As String
     Dim strPathDestino As String
     Dim strRegistro As String
@@ -275,12 +246,6 @@ Partial Public Class frmEys_MenuPrincipal
     Dim strKey As String
     Dim strVerSft As String
     Dim strSvrSqlCnx As String
-    ''' <summary>
-    ''' WithEvents turns this field into a property. Assigning a new control detaches every
-    ''' Handles-bound handler from the old one and attaches it to the new one, and assigning Nothing
-    ''' leaves the handlers attached to nothing. This holds for every WithEvents field in this
-    ''' class.
-    ''' </summary>
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents picNet As System.Windows.Forms.PictureBox
     Dim ExisteCarpeta As Boolean
@@ -289,10 +254,6 @@ Partial Public Class frmEys_MenuPrincipal
     Dim FuncCls As EncDecMD5
     Dim strNomSvr As String
     Dim strPathSsDat As String
-    ''' <summary>
-    ''' A reader or writer held in a field keeps its file open until Close or Dispose is called on
-    ''' it. Another open of the same file can be refused while it is held.
-    ''' </summary>
     Dim objStreamReader As System.IO.StreamReader
     Dim objDesencriptado As Object
     Dim objStreamWriter As System.IO.StreamWriter
@@ -315,10 +276,6 @@ Partial Public Class frmEys_MenuPrincipal
     Dim bolexisteUso As Boolean
     Dim intDia As Integer
     Dim intUsr As Integer
-    ''' <summary>
-    ''' Starts as Date.MinValue (1/1/0001 00:00) until assigned, so any comparison made before that
-    ''' treats it as earlier than every real date.
-    ''' </summary>
     Dim datFecUsr As Date
 
     Friend WithEvents lblLoc As System.Windows.Forms.Label
@@ -393,10 +350,6 @@ Partial Public Class frmEys_MenuPrincipal
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    ''' <summary>
-    ''' Windows Forms timers raise Tick on the UI thread. Handlers can update controls directly, but
-    ''' a slow handler freezes the window until it returns.
-    ''' </summary>
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents sbaPrincipal As System.Windows.Forms.StatusBar
     Friend WithEvents sbpNumeroEmpresa As System.Windows.Forms.StatusBarPanel

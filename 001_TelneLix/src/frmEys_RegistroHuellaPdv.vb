@@ -135,7 +135,7 @@ Public Class frmEys_RegistroHuellaPdv
     Dim bolFinger As Boolean = True
     Dim dtFingers As New DataTable
     Dim bolHuella As Boolean
-    Dim bolExc As Boolean
+    Dim bolExcedeHrs As Boolean
     Dim i As Integer
     Dim strCve As String
     Dim strNumEmp As String
@@ -221,13 +221,13 @@ Public Class frmEys_RegistroHuellaPdv
                 Exhibe_informacion()
                 ErrorProv.SetError(txtEmp, "")
                 Beep()
-                ' bolExc is set only by the hours check in Exhibe_informacion. It is consumed once
+                ' bolExcedeHrs is set only by the hours check in Exhibe_informacion. It is consumed once
                 ' here, so the next lookup saves normally.
-                If Not bolExc Then
+                If Not bolExcedeHrs Then
                     Proceso_grabar()
                     btnCanc.Visible = True
                 Else
-                    bolExc = False
+                    bolExcedeHrs = False
                 End If
             Else
                 Beep()
@@ -862,7 +862,7 @@ Public Class frmEys_RegistroHuellaPdv
                 strMtr = StrDup(2 - Len(decMtr.ToString), "0") & decMtr.ToString
                 lblHrs.Text = strHtr & ":" & strMtr
         End Select
-        ' On an entry decHtr was reset to 0, so in practice this only stops exits. Setting bolExc
+        ' On an entry decHtr was reset to 0, so in practice this only stops exits. Setting bolExcedeHrs
         ' tells txtEmp_TextChanged to skip Proceso_grabar after this returns. The flag must be set
         ' here, after Inicializar_camposTxt, which clears txtEmp and fires TextChanged with an
         ' empty text that triggers nothing.
@@ -870,7 +870,7 @@ Public Class frmEys_RegistroHuellaPdv
             Beep()
             MessageBox.Show("Excede horas trabajadas." & vbCr & "Llame al Gerente.", "NO Autorizado. " & lblHrs.Text.ToString & " horas", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Inicializar_camposTxt()
-            bolExc = True
+            bolExcedeHrs = True
             Exit Sub
         End If
         NuevoToolStripButton.Enabled = True

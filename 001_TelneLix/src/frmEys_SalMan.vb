@@ -886,12 +886,11 @@ Partial Public Class frmEys_SalMan
     End Sub
 
     Private Sub Exhibe_Salida()
-        Dim bolValor As Boolean = True
         strClave = txtEmp.Text
         Leer_Emp()
         Leer_Eys()
         Select Case bolExisteEys
-            Case bolValor
+            Case True
                 fraFecSal.Visible = True
                 fraSalida.Visible = True
                 lblEnt.ForeColor = Color.Red
