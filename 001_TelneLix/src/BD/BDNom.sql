@@ -1,7 +1,7 @@
 -- BDNom_<licence>_<year>: the payroll year database of "Sistema Entradas y Salidas".
 -- Run inside an existing catalog (e.g. BDNom_0001_2024); statements are separated by GO lines.
--- Where each column's place comes from (files as of the first commit; "NAME" = the code names it;
--- other names are made up in the same style; fill-in = no code reads or names that place):
+-- Where each column's place comes from (line numbers as of the first commit; "NAME" = the code
+-- names it; other names are made up in the same style; fill-in = no code reads or names that place):
 --
 -- NomEmp  SELECT * ... WHERE NomEmp_Cve (NAME), read by ordinal in Existe_Emp/Leer_Emp of
 --         frmEys_RegistroHuellaPdv (280-342), frmEys_RegistroHuella (440-508), frmEys_SalMan
@@ -15,7 +15,8 @@
 --         (frmEys_AltaPuestos/AltaDeptos/AltaGrupo keep a key an employee has)
 -- NomEys  positional INSERT (12 values) in frmEys_RegistroHuellaPdv.Proceso_grabar (568-579);
 --         column names from the UPDATEs (Pdv 548, SalMan 705, RegistroHuella 764), the DELETEs in
---         frmEys_MenuPrincipal.3 481 / .5 340, the ALTER and vwEys in frmEys_MenuPrincipal.6 318-353
+--         frmEys_MenuPrincipal.Arranque 481 / .CarpetasYLicencias 340, the ALTER and vwEys in
+--         frmEys_MenuPrincipal.Menus 318-353
 --   0 NomEys_Dia  day of year (compared with '359'..'366')   1 NomEys_Num  employee (NomEmp_Cve)
 --   2 NomEys_Pue  position    3 NomEys_Tip  strReg "0"    4 NomEys_Fec  date
 --   5 NomEys_Fen  entry, GetDateTime(5) in Leer_Eys (Pdv 380, SalMan 461, RegistroHuella 547)
@@ -29,14 +30,16 @@
 -- NomCiu  catalog of cities: 0 NomCiu_Cve key, 1 NomCiu_Nom city, 2 NomCiu_Edo state (the forms
 --         declare strCveCiu, strNomCiu, strNomEdo; no SQL of the first commit reads it); kept by
 --         frmEys_AltaCiudades
--- NomLoc  SELECT * ... WHERE NomLoc_Cve (NAME) in frmEys_MenuPrincipal.4 Leer_Loc (385-400)
+-- NomLoc  SELECT * ... WHERE NomLoc_Cve (NAME) in frmEys_MenuPrincipal.OpcionesYConexiones
+--         Leer_Loc (385-400)
 --   0 NomLoc_Cve  key ("000" = none)   1 NomLoc_Nom  name   2 NomLoc_Url  GetString(2) URL;
 --         kept by frmEys_AltaLoc
 -- vwLoc   SELECT * FROM vwLoc in frmEys_ManParametros.Consultar_Locs (274): NomLoc's columns;
 --         frmEys_ConsultaLoc picks a location from it
--- NomPrm  SELECT * ... WHERE NomPrm_Cve (NAME, "0001") in frmEys_MenuPrincipal.4 Leer_Parametros
---         (296-351) and frmEys_ManParametros.Leer_Parametros (123-153); UPDATEs in ManParametros
---         90, 253 and frmEys_MenuPrincipal.6 18 NAME VecEys, Loc, NomLoc, Url, MaxHrsTrab
+-- NomPrm  SELECT * ... WHERE NomPrm_Cve (NAME, "0001") in
+--         frmEys_MenuPrincipal.OpcionesYConexiones Leer_Parametros (296-351) and
+--         frmEys_ManParametros.Leer_Parametros (123-153); UPDATEs in ManParametros 90, 253 and
+--         frmEys_MenuPrincipal.Menus 18 NAME VecEys, Loc, NomLoc, Url, MaxHrsTrab
 --   0 NomPrm_Cve   1-6 fill-in   7 NomPrm_VecEys GetString(7)   8 NomPrm_Loc GetString(8)
 --   9 NomPrm_NomLoc GetString(9)   10 NomPrm_Url GetString(10)   11-76 fill-in
 --   77 NomPrm_MaxHrsTrab  GetDecimal(77)
@@ -49,7 +52,7 @@
 -- NomRep  custom employee reports, kept by frmEys_AltaRepPer and read by frmEys_ImpRepPer:
 --   0 NomRep_Cve  number 1-9 (frmEys_ImpReportes case 9 loads Empleados<n>.rpt)   1 NomRep_Tit title
 --   2 NomRep_VecCol  one "1"/"0" per NomEmp column by ordinal: the columns the report shows
--- vwEys   made by frmEys_MenuPrincipal.6 Modifica_vwEys (345-353) at every start; shipped here
+-- vwEys   made by frmEys_MenuPrincipal.Menus Modifica_vwEys (345-353) at every start; shipped here
 --         with the same text so the reports find it before the menu's Load has run
 
 CREATE TABLE NomEmp (

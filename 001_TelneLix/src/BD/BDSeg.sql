@@ -1,7 +1,7 @@
 -- BDSeg: users, options, years and the security log of "Sistema Entradas y Salidas".
 -- Run inside an existing catalog named BDSeg; statements are separated by GO lines.
--- Where each column's place comes from (files as of the first commit; "NAME" = the code names it;
--- other names are made up in the same style):
+-- Where each column's place comes from (line numbers as of the first commit; "NAME" = the code
+-- names it; other names are made up in the same style):
 --
 -- SegUsuarios  read by SELECT * in frmEys_Autorizar.Leer_usuario (106-114)
 --   0 SegUsuarios_ClaveUsuario     NAME, WHERE key (user number, txtUsuario MaxLength 4)
@@ -11,12 +11,12 @@
 --   4 SegUsuarios_Password         GetString(4)  compared with txtPassword (MaxLength 10)
 --   5 SegUsuarios_Res05            fill-in, never read
 --   6 SegUsuarios_Autorizaciones   GetString(6)  authorisations vector
--- SegOpciones  read by SELECT * in frmEys_MenuPrincipal.4 Leer_Opciones (19-30)
---              and frmEys_Autorizar.Leer_Opciones (210-217)
+-- SegOpciones  read by SELECT * in frmEys_MenuPrincipal.OpcionesYConexiones Leer_Opciones
+--              (19-30) and frmEys_Autorizar.Leer_Opciones (210-217)
 --   0 SegOpciones_ClaveUsuarioSistema  NAME, WHERE key = user number & modSistema
 --   1 SegOpciones_Nombre               GetString(1)  name
 --   2 SegOpciones_VectorOpciones       GetString(2)  one "1"/"0" per option (Autorizar reads 26)
--- SegAnos      read by SELECT * in frmEys_MenuPrincipal.3 Leer_VectorAnos (655-664)
+-- SegAnos      read by SELECT * in frmEys_MenuPrincipal.Arranque Leer_VectorAnos (655-664)
 --   0 SegAnos_Clave                NAME, WHERE key ("0001")
 --   1 SegAnos_VectorAnos           GetString(1)  4 characters (the year) per system
 -- SegSeguridad security log; the first commit never names it: the name and the column list are
