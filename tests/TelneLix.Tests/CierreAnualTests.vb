@@ -60,7 +60,7 @@ Public Class CierreAnualTests
 
     <Fact>
     Public Sub Drops_an_earlier_year_but_never_the_year_in_operation()
-        SqlStandIn.Crear(strPrefijo & strAnoAnt, Path.Combine(SqlStandIn.Raiz(), "001_TelneLix", "src", "BD", "BDNom.sql"))
+        SqlStandIn.Crear(strPrefijo & strAnoAnt, Path.Combine(SqlStandIn.Raiz(), "TelneLix", "BD", "BDNom.sql"))
         Using frm As New frmEys_BorrarAnosAnteriores
             frm.Show()
             Assert.Equal({strAnoAnt, modAno}, frm.lstAnos.Items.Cast(Of String).ToArray())

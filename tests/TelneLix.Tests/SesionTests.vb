@@ -51,7 +51,7 @@ Public Class SesionTests
         Dim strAnoAct As String = modAno
         Dim strAnoAnt As String = CStr(Val(modAno) - 1)
         Dim strAnt As String = "BDNom_" & SqlStandIn.Licencia & "_" & strAnoAnt
-        SqlStandIn.Crear(strAnt, Path.Combine(SqlStandIn.Raiz(), "001_TelneLix", "src", "BD", "BDNom.sql"))
+        SqlStandIn.Crear(strAnt, Path.Combine(SqlStandIn.Raiz(), "TelneLix", "BD", "BDNom.sql"))
         Dim strSel As String = Nothing, strAnos As String() = Nothing
         Try
             Dialogos(Sub()

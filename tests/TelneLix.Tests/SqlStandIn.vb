@@ -59,7 +59,7 @@ Public Class SqlStandIn
     Public Sub Reset()
         For Each strBD As String In {modstrBDSEG, modstrBDNom}
             Dim strEsquema As String = If(strBD = modstrBDSEG, "BDSeg.sql", "BDNom.sql")
-            Crear(strBD, Path.Combine(Raiz(), "001_TelneLix", "src", "BD", strEsquema))
+            Crear(strBD, Path.Combine(Raiz(), "TelneLix", "BD", strEsquema))
         Next
     End Sub
 
