@@ -1964,7 +1964,6 @@ namespace RenviNia.AT7
                     return retVal;
                 }
 
-                // Transformation 1: Convert
                 System.Drawing.Imaging.BitmapData datBitmapData =
                     pixelData.LockBits(
                     new System.Drawing.Rectangle(0, 0, pixelData.Width, pixelData.Height),
@@ -1974,11 +1973,10 @@ namespace RenviNia.AT7
                 // to 0xFF. For example, 0x80 becomes 0xFF808080, an opaque mid-gray.
                 for (int i = 0; i < sizeOfBuf; ++i)
                 {
-                    UInt32 tmp = (UInt32)System.Runtime.InteropServices.Marshal.ReadByte(pixelBuffer, i);
-                    UInt32 rgb = tmp << 16;
-                    UInt32 grb = tmp << 8;
-                    UInt32 brg = tmp;
-                    tmp = 0xFF000000u | (rgb) | (grb) | (brg);
+                    UInt32 tmp = System.Runtime.InteropServices.Marshal.ReadByte(pixelBuffer, i);
+                    UInt32 red = tmp << 16;
+                    UInt32 green = tmp << 8;
+                    tmp = 0xFF000000u | red | green | tmp;
                     // The offset i*4 assumes the rows are packed with no gaps. This holds because
                     // a 32bpp locked bitmap always has a stride of exactly Width*4 bytes.
                     System.Runtime.InteropServices.Marshal.WriteInt32(datBitmapData.Scan0, i * sizeof(UInt32), (int)tmp);
@@ -2095,7 +2093,7 @@ namespace RenviNia.AT7
                 Int16 retVal = 0;
                 // The image buffer size is queried before ending enrollment, but the value is not
                 // used by the call that follows.
-                int imgSiz = GetImageBufferSize();
+                GetImageBufferSize();
 
                 if (IntPtr.Size == 4)
                     retVal = ATEndEnroll(ref enrollResults, IntPtr.Zero);
