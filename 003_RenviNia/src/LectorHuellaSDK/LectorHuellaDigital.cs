@@ -11,35 +11,35 @@ namespace LectorHuellaSDK
     {
         public UsuarioHuella IdentificarUsuario()
         {
-            FrameHuella huella = new FrameHuella(FrameHuella.Operacion.IDENTIFICAR);
-            UsuarioHuella huella2;
+            FrameHuella PantallaLector = new FrameHuella(FrameHuella.Operacion.IDENTIFICAR);
+            UsuarioHuella usuario;
             try
             {
                 // A non-OK result and any exception both yield null, so the caller cannot tell a
                 // cancel from a failure.
-                if (huella.ShowDialog() != DialogResult.OK)
+                if (PantallaLector.ShowDialog() != DialogResult.OK)
                 {
                     return null;
                 }
-                return new UsuarioHuella { NombreUsuario = huella.UserName, DedoUsuario = huella.UserFinger };
+                return new UsuarioHuella { NombreUsuario = PantallaLector.UserName, DedoUsuario = PantallaLector.UserFinger };
             }
             catch (Exception)
             {
-                huella2 = null;
+                usuario = null;
             }
             finally
             {
-                huella.Dispose();
+                PantallaLector.Dispose();
             }
-            return huella2;
+            return usuario;
         }
 
         public void MuestraPantallaLector()
         {
-            FrameHuella huella = new FrameHuella(FrameHuella.Operacion.ESTANDAR);
+            FrameHuella PantallaLector = new FrameHuella(FrameHuella.Operacion.ESTANDAR);
             try
             {
-                huella.ShowDialog();
+                PantallaLector.ShowDialog();
             }
             catch (Exception exception)
             {
@@ -49,16 +49,16 @@ namespace LectorHuellaSDK
             }
             finally
             {
-                huella.Dispose();
+                PantallaLector.Dispose();
             }
         }
 
         public void MuestraPantallaUsuarios()
         {
-            FrameHuella huella = new FrameHuella(FrameHuella.Operacion.BASE_DATOS);
+            FrameHuella PantallaBaseDatos = new FrameHuella(FrameHuella.Operacion.BASE_DATOS);
             try
             {
-                huella.ShowDialog();
+                PantallaBaseDatos.ShowDialog();
             }
             catch (Exception exception)
             {
@@ -66,59 +66,55 @@ namespace LectorHuellaSDK
             }
             finally
             {
-                huella.Dispose();
+                PantallaBaseDatos.Dispose();
             }
         }
 
         public UsuarioHuella RegistrarUsuario(string NombreUsuario)
         {
-            FrameHuella huella = new FrameHuella(FrameHuella.Operacion.REGISTRAR) {
+            FrameHuella PantallaLector = new FrameHuella(FrameHuella.Operacion.REGISTRAR) {
                 UserName = NombreUsuario
             };
-            UsuarioHuella huella2 = null;
+            UsuarioHuella usuario = null;
             try
             {
-                if (huella.ShowDialog() != DialogResult.OK)
+                if (PantallaLector.ShowDialog() != DialogResult.OK)
                 {
                     return null;
                 }
                 // Name and finger are read back from the dialog after it closes, not copied from
                 // the argument.
-                huella2 = new UsuarioHuella {
-                    NombreUsuario = huella.UserName,
-                    DedoUsuario = huella.UserFinger
+                usuario = new UsuarioHuella {
+                    NombreUsuario = PantallaLector.UserName,
+                    DedoUsuario = PantallaLector.UserFinger
                 };
             }
             catch (Exception)
             {
-                huella2 = null;
+                usuario = null;
             }
             finally
             {
-                huella.Dispose();
+                PantallaLector.Dispose();
             }
-            return huella2;
+            return usuario;
         }
 
         public bool VerificarUsuario(string NombreUsuario, int DedoUsuario)
         {
-            FrameHuella huella = new FrameHuella(FrameHuella.Operacion.VERIFICAR) {
+            FrameHuella PantallaLector = new FrameHuella(FrameHuella.Operacion.VERIFICAR) {
                 UserName = NombreUsuario,
                 UserFinger = DedoUsuario
             };
             try
             {
-                UsuarioHuella huella2;
-                if (huella.ShowDialog() != DialogResult.OK)
+                if (PantallaLector.ShowDialog() != DialogResult.OK)
                 {
                     return false;
                 }
                 // True only for OK and a dialog UserName equal to the argument by ordinal
                 // comparison; the finger is not compared. Exceptions give false.
-                return ((huella2 = new UsuarioHuella {
-                    NombreUsuario = huella.UserName,
-                    DedoUsuario = huella.UserFinger
-                }).NombreUsuario == NombreUsuario);
+                return PantallaLector.UserName == NombreUsuario;
             }
             catch (Exception)
             {
@@ -126,7 +122,7 @@ namespace LectorHuellaSDK
             }
             finally
             {
-                huella.Dispose();
+                PantallaLector.Dispose();
             }
         }
     }

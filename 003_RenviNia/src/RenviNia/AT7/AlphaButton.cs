@@ -251,17 +251,17 @@ namespace RenviNia.AT7
                     
             if (ButtonImages != null)
             {
-                ColorMatrix cm = new ColorMatrix();
+                ColorMatrix cm;
                 Rectangle rDest, rSrc;
                 Graphics g;
 
-                rSrc = new Rectangle(0, 0, imageWidth, imageHeight);
-                rDest = new Rectangle(this.Left, this.Top, imageWidth, imageHeight);
+                rDest = new Rectangle(0, 0, imageWidth, imageHeight);
+                rSrc = new Rectangle(this.Left, this.Top, imageWidth, imageHeight);
                 g = pea.Graphics;
                 // Copies the part of the parent's background image under this button, taken at its
                 // Left and Top, to the button origin so the translucent tile blends over it. The
                 // parent needs a BackgroundImage.
-                g.DrawImage(Parent.BackgroundImage, rSrc, rDest, GraphicsUnit.Pixel); 
+                g.DrawImage(Parent.BackgroundImage, rDest, rSrc, GraphicsUnit.Pixel); 
 
                 ImageAttributes attr;
                 cm = new ColorMatrix();
@@ -280,7 +280,7 @@ namespace RenviNia.AT7
                 Rectangle enlargeRectangle = new Rectangle(0, 0, imageWidth, imageHeight);
 
                 // Set the borders on the transparent background
-                g.DrawImage((Image)ButtonImages, enlargeRectangle, xOffset, yOffset, imageWidth,
+                g.DrawImage(ButtonImages, enlargeRectangle, xOffset, yOffset, imageWidth,
                     imageHeight, GraphicsUnit.Pixel, attr);
                 attr.Dispose();
             }

@@ -12,24 +12,22 @@ namespace RenviNia.AT7
 		public static GraphicsPath CalculateControlGraphicsPath(Bitmap bitmap)
 		{
 			GraphicsPath path = new GraphicsPath();
-			Color pixel = bitmap.GetPixel(0, 0);
-			int num = 0;
+			Color background = bitmap.GetPixel(0, 0);
+			int runStart = 0;
 			for (int i = 0; i < bitmap.Height; i++)
 			{
-				num = 0;
 				for (int j = 0; j < bitmap.Width; j++)
 				{
-					if (bitmap.GetPixel(j, i) != pixel)
+					if (bitmap.GetPixel(j, i) != background)
 					{
-						num = j;
+						runStart = j;
 						int x = j;
-						x = num;
 						while (x < bitmap.Width)
 						{
-							if (bitmap.GetPixel(x, i) == pixel) break;
+							if (bitmap.GetPixel(x, i) == background) break;
 							x++;
 						}
-						path.AddRectangle(new Rectangle(num, i, x-num, 1));
+						path.AddRectangle(new Rectangle(runStart, i, x-runStart, 1));
 						j = x;
 					}
 				}
