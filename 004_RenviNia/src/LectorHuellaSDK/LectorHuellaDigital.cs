@@ -104,10 +104,7 @@ namespace LectorHuellaSDK
             {
                 if (PantallaLector.ShowDialog() == DialogResult.OK)
                 {
-                    UsuarioHuella u = new UsuarioHuella();
-                    u.NombreUsuario = PantallaLector.UserName;
-                    u.DedoUsuario = PantallaLector.UserFinger;
-                    return u.NombreUsuario == NombreUsuario;
+                    return PantallaLector.UserName == NombreUsuario;
                 }
                 return false;
             }

@@ -1,5 +1,3 @@
-// project-atsdk70-libdll : ATDotNet.cs
-
 using System;
 using System.Diagnostics;
 using System.Drawing;
@@ -1910,7 +1908,7 @@ namespace RenviNia.AT7
 		/// AT_FAILED</returns>
 		public short CopyImagePixels(ref Bitmap pixelData, IntPtr dispImage)
 		{
-			IntPtr p = IntPtr.Zero;
+			IntPtr pixelBuffer = IntPtr.Zero;
 			try
 			{
 				// One byte of gray per pixel, so the native buffer holds exactly width times
@@ -1920,23 +1918,23 @@ namespace RenviNia.AT7
 
 				// Unmanaged scratch buffer that receives the raw gray pixels. It is freed before
 				// the method returns, on every path.
-				p = Marshal.AllocHGlobal(size);
+				pixelBuffer = Marshal.AllocHGlobal(size);
 
 				short ret = 0;
 
 				if (IntPtr.Size == 4)
 				{
-					ret = ATCopyImagePixels(p, dispImage);
+					ret = ATCopyImagePixels(pixelBuffer, dispImage);
 				}
 				else
 				{
-					ret = ATCopyImagePixels64(p, dispImage);
+					ret = ATCopyImagePixels64(pixelBuffer, dispImage);
 				}
 
 				// On a failed copy the buffer holds nothing, so the bitmap is left as it was.
 				if (ret != AT_OK)
 				{
-					Marshal.FreeHGlobal(p);
+					Marshal.FreeHGlobal(pixelBuffer);
 					return ret;
 				}
 
@@ -1952,15 +1950,14 @@ namespace RenviNia.AT7
 				for (int i = 0; i < size; i++)
 				{
 					// Gray value 0 to 255 for pixel i.
-					uint b = Marshal.ReadByte(p, i);	
+					uint b = Marshal.ReadByte(pixelBuffer, i);	
 					// The same gray value is copied into the red, green and blue bytes so the
-					// pixel stays gray. The name g here does not match the byte position the shift
-					// puts it in, but with equal values the result is the same.
-					uint g = b << 16;
-					uint r = b << 8;
+					// pixel stays gray.
+					uint r = b << 16;
+					uint g = b << 8;
 					
 					// Alpha is forced to fully opaque. Example: gray 0x80 becomes 0xFF808080.
-					b = b | 0xFF000000 | g | r;
+					b = b | 0xFF000000 | r | g;
 
 					// The pixel is written at byte offset i*4, matching the four bytes per pixel
 					// of Format32bppArgb.
@@ -1969,7 +1966,7 @@ namespace RenviNia.AT7
 
 				// The bits must be unlocked before the bitmap is used or drawn again.
 				pixelData.UnlockBits(bmpData);
-				Marshal.FreeHGlobal(p);
+				Marshal.FreeHGlobal(pixelBuffer);
 
 				// ret is the native copy result, AT_OK here, and the bitmap has been overwritten
 				// from the buffer.
@@ -1977,7 +1974,7 @@ namespace RenviNia.AT7
 			}
 			catch(Exception ex)
 			{
-				Marshal.FreeHGlobal(p);
+				Marshal.FreeHGlobal(pixelBuffer);
 				Trace.WriteLine("ERR RenviNia_CopyImagePixels: " + ex.Message);
 				return AT_FUNCTION_FAILED;
 			}
@@ -2368,9 +2365,9 @@ namespace RenviNia.AT7
 					ret = ATGetListOfAllUsersW64(out ptrUsers);
 				}
 
-				// Zero is AT_OK. On any other result nothing was handed over, so nothing is read
-				// or released and the list stays empty.
-				if (ret == 0)
+				// On any result other than AT_OK nothing was handed over, so nothing is read or
+				// released and the list stays empty.
+				if (ret == AT_OK)
 				{
 					// The user count is the 32-bit value at byte offset 4 of the native list
 					// header.

@@ -47,25 +47,21 @@ namespace RenviNia.AT7
             // must not be null here.
             if (bmBackground == null)
             {
-                Rectangle bAreaP = new Rectangle(this.Left, this.Top, this.ClientSize.Width, this.ClientSize.Height);
+                Rectangle parentArea = new Rectangle(this.Left, this.Top, this.ClientSize.Width, this.ClientSize.Height);
                 using (Bitmap bmParent = new Bitmap(Parent.BackgroundImage))
-                    bmBackground = bmParent.Clone(bAreaP, Parent.BackgroundImage.PixelFormat);
+                    bmBackground = bmParent.Clone(parentArea, Parent.BackgroundImage.PixelFormat);
             }
 
-            Rectangle targetRect = pea.ClipRectangle;
-            GraphicsUnit unit = GraphicsUnit.Pixel;
-
-            pea.Graphics.DrawImage(bmBackground, pea.ClipRectangle, targetRect, unit);
+            pea.Graphics.DrawImage(bmBackground, pea.ClipRectangle, pea.ClipRectangle, GraphicsUnit.Pixel);
         }
 
         private void AlphaListBox_DrawItem(object sender, System.Windows.Forms.DrawItemEventArgs e)
         {
-            Rectangle targetRect = new Rectangle(this.Left, this.Top + e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);
-            GraphicsUnit unit = GraphicsUnit.Pixel;
+            Rectangle sourceRect = new Rectangle(this.Left, this.Top + e.Bounds.Top, e.Bounds.Width, e.Bounds.Height);
 
             // The parent's background is redrawn under the item before the text, so earlier text
             // does not show through.
-            e.Graphics.DrawImage(Parent.BackgroundImage, e.Bounds, targetRect, unit);
+            e.Graphics.DrawImage(Parent.BackgroundImage, e.Bounds, sourceRect, GraphicsUnit.Pixel);
 
             if (e.Index >= 0 && e.Index < this.Items.Count)
                 e.Graphics.DrawString(this.Items[e.Index].ToString(),

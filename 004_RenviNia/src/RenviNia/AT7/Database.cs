@@ -58,9 +58,9 @@ namespace RenviNia.AT7
         public bool m_usingFlash;
         public bool m_NoFlashAvailable;
 
-        public Database(ATDotNet ATDotNetper)
+        public Database(ATDotNet atDotNet)
 		{
-            renvinia = ATDotNetper;
+            renvinia = atDotNet;
 
             RegistryKey regkey;
             regkey = Registry.CurrentUser;
@@ -363,8 +363,7 @@ namespace RenviNia.AT7
                 int tSize = reader.ReadInt32();
                 m_templates[m_userCount].templateSize = (uint)tSize;
                 m_templates[m_userCount].template = pTemplate = Marshal.AllocHGlobal(tSize);
-                byte[] templateBytes = new byte[tSize];
-                templateBytes = reader.ReadBytes(tSize);
+                byte[] templateBytes = reader.ReadBytes(tSize);
                 Marshal.Copy(templateBytes, 0, m_templates[m_userCount].template, tSize);
                 // 0xFF marks the entry as disk-backed rather than a flash slot.
                 m_templates[m_userCount].pbaIndex = 0xFF;
